@@ -305,12 +305,12 @@ Public Class Dati_grafico
         End If
 
         ' Anything smaller than 1E-7 in size is replaced by 1E-6; 5E-8 becomes 0.000001.
-        If Math.Abs(RisoluzioneX.Text) < 0.0000001 Then
+        If Math.Abs(CDbl(RisoluzioneX.Text)) < 0.0000001 Then
             RisoluzioneX.Text = 0.000001
             MsgBox("Risoluzione troppo bassa. Impostarne un'altra")
         End If
 
-        If Math.Abs(RisoluzioneY.Text) < 0.0000001 Then
+        If Math.Abs(CDbl(RisoluzioneY.Text)) < 0.0000001 Then
             RisoluzioneY.Text = 0.000001
             MsgBox("Risoluzione troppo bassa. Impostarne un'altra")
         End If
@@ -318,14 +318,14 @@ Public Class Dati_grafico
     End Sub
 
     Private Sub RisoluzioneX_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles RisoluzioneX.LostFocus
-        If Math.Abs(RisoluzioneX.Text) < 0.0000001 Then
+        If Math.Abs(CDbl(RisoluzioneX.Text)) < 0.0000001 Then
             RisoluzioneX.Text = 0.000001
             MsgBox("Risoluzione troppo bassa. Impostarne un'altra")
         End If
     End Sub
 
     Private Sub RisoluzioneY_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles RisoluzioneY.LostFocus
-        If Math.Abs(RisoluzioneY.Text) < 0.0000001 Then
+        If Math.Abs(CDbl(RisoluzioneY.Text)) < 0.0000001 Then
             RisoluzioneY.Text = 0.000001
             MsgBox("Risoluzione troppo bassa. Impostarne un'altra")
         End If
