@@ -1067,7 +1067,7 @@ Public Class Form1
     Private Sub Esci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Esci.Click
         Me.Close()
     End Sub
-    Private Sub GraficiWndow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GraficiWndow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FinestraStudio.Click
         If FinestraGrafico.Text = "" Then
             FinestraGrafico = New FormStudio()
             FinestraGrafico.MdiParent = Me
@@ -1088,7 +1088,10 @@ Public Class Form1
             FormInserisci.FunzColor.BackColor = FunctionColor(FunzioniInserite.SelectedIndex)
             FormInserisci.ShowDialog()
             If ModBool = False Then
+                Dim indice As Integer = FunzioniInserite.SelectedIndex
+                Dim spuntata As Boolean = FunzioniInserite.GetItemChecked(indice)
                 FunzioniInserite.Items(FunzioniInserite.SelectedIndex) = Espressioni(FunzioniInserite.SelectedIndex) ' modifica una item nella checklist box nella posizione specificata
+                FunzioniInserite.SetItemChecked(indice, spuntata) 'sotto Mono l'elemento sostituito perde la spunta
                 RicalcolaGrafico(Espressioni)
                 DisegnaGrafici()
             End If
