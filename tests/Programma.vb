@@ -1,0 +1,171 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Avvia il programma una sola volta, come fa il suo avvio, e risponde alle finestre modali che il
+''' codice apre, come farebbe l'utente.
+''' </summary>
+Module Programma
+    Private Const Nascosti As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private avviato As Boolean
+
+    ''' <summary>
+    ''' La finestra principale: l'istanza predefinita Form1 che My.MyApplication.OnCreateMainForm
+    ''' sceglie come MainForm e che l'avvio mostra.
+    ''' </summary>
+    Function Principale() As Form1
+        If Not avviato Then
+            avviato = True
+            Dim app As New Global.Grafici_2D.My.MyApplication()
+            GetType(Global.Grafici_2D.My.MyApplication).GetMethod("OnCreateMainForm", Nascosti).Invoke(app, Nothing)
+            Dim finestra As Form = GetType(Global.Grafici_2D.My.MyApplication).GetProperty("MainForm", Nascosti).GetValue(app)
+            finestra.Show()
+            Application.DoEvents()
+        End If
+        Return Global.Grafici_2D.My.MyProject.Forms.Form1
+    End Function
+
+    ''' <summary>
+    ''' Riporta il programma al modo y=f(x), senza funzioni e con i limiti -2..2 (pulsante Centra).
+    ''' </summary>
+    Function Pulita() As Form1
+        Dim f = Principale()
+        If Form1.ParamFunzione Then f.VaiAFunzioni.PerformClick()
+        For i = 0 To f.FunzioniInserite.Items.Count - 1
+            f.FunzioniInserite.SetItemChecked(i, True)
+        Next
+        f.Elimina.PerformClick()
+        Form1.EspresXt = "" : Form1.EspresYt = ""
+        Form1.GrigliaOn = False
+        Messaggi(Sub() Premi(f.CentraAssi))
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Un clic su un pulsante della barra, per la stessa via di ToolBar.ButtonClick.
+    ''' </summary>
+    Sub Premi(ByVal pulsante As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", Nascosti).Invoke(pulsante.Parent, {New ToolBarButtonClickEventArgs(pulsante)})
+    End Sub
+
+    ''' <summary>
+    ''' Alla prima finestra visibile di tipo T (anche una modale aperta dopo) esegue risposta.
+    ''' </summary>
+    Sub QuandoAperta(Of T As Form)(ByVal risposta As Action(Of T))
+        Attendi(Function() Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible), risposta)
+    End Sub
+
+    ''' <summary>
+    ''' Quando il dialogo comune (file, colore, carattere, stampa) è aperto, esegue risposta.
+    ''' </summary>
+    Sub QuandoAperto(Of T As CommonDialog)(ByVal dialogo As T, ByVal risposta As Action(Of T))
+        Attendi(Function()
+                    Dim f As Form = GetType(CommonDialog).GetField("form", Nascosti).GetValue(dialogo)
+                    Return If(f IsNot Nothing AndAlso f.Visible, dialogo, Nothing)
+                End Function, risposta)
+    End Sub
+
+    Private Sub Attendi(Of T As Class)(ByVal cerca As Func(Of T), ByVal risposta As Action(Of T))
+        Dim orologio As New Timer With {.Interval = 30}
+        AddHandler orologio.Tick, Sub()
+                                      Dim trovato = cerca()
+                                      If trovato IsNot Nothing Then
+                                          orologio.Dispose()
+                                          risposta(trovato)
+                                      End If
+                                  End Sub
+        orologio.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Il controllo interno di un dialogo di Mono (per esempio "okButton"), come lo vede l'utente.
+    ''' </summary>
+    Function Interno(Of T)(ByVal dialogo As Object, ByVal nome As String) As T
+        Dim tipo = dialogo.GetType()
+        While tipo.GetField(nome, Nascosti) Is Nothing
+            tipo = tipo.BaseType
+        End While
+        Return DirectCast(tipo.GetField(nome, Nascosti).GetValue(dialogo), T)
+    End Function
+
+    ''' <summary>
+    ''' Sceglie il colore nel dialogo dei colori e preme OK.
+    ''' </summary>
+    Sub RispondiColore(ByVal dialogo As ColorDialog, ByVal colore As Color)
+        QuandoAperto(dialogo, Sub(d)
+                                  Interno(Of Panel)(d, "selectedColorPanel").BackColor = colore
+                                  Interno(Of Button)(d, "okButton").PerformClick()
+                              End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Scrive il nome del file, sceglie il tipo e preme il pulsante Salva/Apri del dialogo.
+    ''' </summary>
+    Sub RispondiFile(ByVal dialogo As FileDialog, ByVal percorso As String, Optional ByVal tipo As Integer = 1)
+        QuandoAperto(dialogo, Sub(d)
+                                  Interno(Of ComboBox)(d, "fileTypeComboBox").SelectedIndex = tipo - 1
+                                  Interno(Of ComboBox)(d, "fileNameComboBox").Text = percorso
+                                  Interno(Of Button)(d, "openSaveButton").PerformClick()
+                              End Sub)
+    End Sub
+
+    Private ReadOnly TipoMessaggio As Type = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
+
+    ''' <summary>
+    ''' Esegue azione rispondendo OK (o Sì) a ogni MsgBox che apre; ne restituisce i testi.
+    ''' </summary>
+    Function Messaggi(ByVal azione As Action) As List(Of String)
+        Dim testi As New List(Of String)
+        Dim orologio As New Timer With {.Interval = 30}
+        AddHandler orologio.Tick, Sub()
+                                      For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                          If f.GetType() Is TipoMessaggio AndAlso f.Visible Then
+                                              testi.Add(CStr(TipoMessaggio.GetField("msgbox_text", Nascosti).GetValue(f)))
+                                              DirectCast(f.AcceptButton, Button).PerformClick()
+                                          End If
+                                      Next
+                                  End Sub
+        orologio.Start()
+        Try
+            azione()
+        Finally
+            orologio.Dispose()
+        End Try
+        Return testi
+    End Function
+
+    ''' <summary>
+    ''' Aggiunge una funzione y=f(x) come l'utente: Aggiungi, testo nella prima scheda, OK.
+    ''' </summary>
+    Function Aggiungi(ByVal espressione As String) As List(Of String)
+        Dim f = Principale()
+        QuandoAperta(Of FormInserisci)(Sub(d)
+                                           d.TextBox1.Text = espressione
+                                           If espressione <> "" Then d.OKIns.PerformClick()
+                                           If d.Visible Then d.NoIns.PerformClick()
+                                       End Sub)
+        Return Messaggi(Sub() f.Aggiungi.PerformClick())
+    End Function
+
+    ''' <summary>
+    ''' Quanti pixel di flag hanno il colore dato.
+    ''' </summary>
+    Function Pixel(ByVal colore As Color, Optional ByVal immagine As Bitmap = Nothing) As Integer
+        If immagine Is Nothing Then immagine = Form1.flag
+        Dim n As Integer
+        For x = 0 To immagine.Width - 1
+            For y = 0 To immagine.Height - 1
+                If immagine.GetPixel(x, y).ToArgb() = colore.ToArgb() Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    ''' <summary>
+    ''' Il valore di y(x) nella tabella che il programma ha calcolato per la funzione n.
+    ''' </summary>
+    Function Ordinata(ByVal n As Integer, ByVal x As Double) As Double
+        Return Form1.Funzioni(n)(CInt((x - Form1.XlimMin) / Form1.Xrisol))
+    End Function
+End Module
