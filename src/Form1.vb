@@ -1041,7 +1041,7 @@ Public Class Form1
         If Espressioni Is Nothing Then
             valore1 = "Nessun grafico da stampare"
         Else
-            For cont = 0 To Espressioni.Length - 1
+            For cont = 0 To NumeroFunzione - 1
                 valore1 = valore1 + Espressioni(cont) + " , "
             Next
 
@@ -1051,8 +1051,10 @@ Public Class Form1
         e.Graphics.DrawImage(FinestraGrafico.PictureGrafico.Image, 0, 190)
     End Sub
     Private Sub AnteprimaStampa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnteprimaStampa.Click
+        Dim stampa As Printing.PrintController = GraficoDaStampare.PrintController
         DialogoAnteprimaStampa.Document = GraficoDaStampare
         DialogoAnteprimaStampa.ShowDialog()
+        GraficoDaStampare.PrintController = stampa 'sotto Mono l'anteprima lascia al documento il proprio controller e Stampa non stamperebbe
     End Sub
     Private Sub CalcVal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalcVal.Click
         Dim CalcolaFunz As New ValutaFunzioni

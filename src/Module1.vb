@@ -473,6 +473,7 @@ Module Module1
                             errore = "4: Espressione non valida. Si ricorda di usare " & arg & " come variabile"
                             GoTo ExitF
                     End Select
+                Case "" ' espressione vuota: il messaggio 7 viene dato dopo il ciclo
                 Case Else
                     errore = "5: Espressione non valida"
                     GoTo ExitF

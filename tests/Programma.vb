@@ -117,11 +117,13 @@ Module Programma
     ''' </summary>
     Function Messaggi(ByVal azione As Action) As List(Of String)
         Dim testi As New List(Of String)
+        Dim esterni = raccolti
+        raccolti = testi
         Dim orologio As New Timer With {.Interval = 30}
         AddHandler orologio.Tick, Sub()
                                       For Each f In Application.OpenForms.Cast(Of Form).ToList()
                                           If f.GetType() Is TipoMessaggio AndAlso f.Visible Then
-                                              testi.Add(CStr(TipoMessaggio.GetField("msgbox_text", Nascosti).GetValue(f)))
+                                              raccolti.Add(CStr(TipoMessaggio.GetField("msgbox_text", Nascosti).GetValue(f)))
                                               DirectCast(f.AcceptButton, Button).PerformClick()
                                           End If
                                       Next
@@ -131,9 +133,15 @@ Module Programma
             azione()
         Finally
             orologio.Dispose()
+            raccolti = esterni
         End Try
         Return testi
     End Function
+
+    ''' <summary>
+    ''' I testi vanno al Messaggi più interno in corso.
+    ''' </summary>
+    Private raccolti As List(Of String)
 
     ''' <summary>
     ''' Aggiunge una funzione y=f(x) come l'utente: Aggiungi, testo nella prima scheda, OK.
@@ -167,5 +175,77 @@ Module Programma
     ''' </summary>
     Function Ordinata(ByVal n As Integer, ByVal x As Double) As Double
         Return Form1.Funzioni(n)(CInt((x - Form1.XlimMin) / Form1.Xrisol))
+    End Function
+End Module
+
+''' <summary>
+''' Coordinate del grafico in pixel di flag, come le calcola Form1.
+''' </summary>
+Module Grafico
+    Function Px(ByVal x As Double) As Integer
+        Return CInt((x - Form1.XlimMin) * Form1.larghezza / (Form1.XlimMax - Form1.XlimMin))
+    End Function
+
+    Function Py(ByVal y As Double) As Integer
+        Return CInt((y - Form1.YlimMax) * Form1.altezza / (Form1.YlimMin - Form1.YlimMax))
+    End Function
+
+    ''' <summary>
+    ''' Quanti pixel del rettangolo di flag (in pixel) soddisfano il criterio.
+    ''' </summary>
+    Function Conta(ByVal criterio As Func(Of Color, Boolean), ByVal x0 As Integer, ByVal y0 As Integer, ByVal larghezza As Integer, ByVal altezza As Integer) As Integer
+        Dim n As Integer
+        For x = Math.Max(0, x0) To Math.Min(Form1.flag.Width - 1, x0 + larghezza - 1)
+            For y = Math.Max(0, y0) To Math.Min(Form1.flag.Height - 1, y0 + altezza - 1)
+                If criterio(Form1.flag.GetPixel(x, y)) Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    Function PixelIn(ByVal colore As Color, ByVal x0 As Integer, ByVal y0 As Integer, ByVal larghezza As Integer, ByVal altezza As Integer) As Integer
+        Return Conta(Function(c) c.ToArgb() = colore.ToArgb(), x0, y0, larghezza, altezza)
+    End Function
+
+    ''' <summary>
+    ''' Quanti pixel non bianchi (scritte, segni) ci sono nel rettangolo di flag.
+    ''' </summary>
+    Function Scritti(ByVal x0 As Integer, ByVal y0 As Integer, ByVal larghezza As Integer, ByVal altezza As Integer) As Integer
+        Return Conta(Function(c) c.ToArgb() <> Color.White.ToArgb(), x0, y0, larghezza, altezza)
+    End Function
+
+    ''' <summary>
+    ''' Vero se vicino al punto (x; y) del grafico c'è un pixel del colore dato.
+    ''' </summary>
+    Function Passa(ByVal colore As Color, ByVal x As Double, ByVal y As Double) As Boolean
+        Return PixelIn(colore, Px(x) - 2, Py(y) - 2, 5, 5) > 0
+    End Function
+End Module
+
+''' <summary>
+''' Osserva la finestra di avanzamento, che RicalcolaGrafico mostra e chiude senza cedere il controllo.
+''' </summary>
+Module Avanzamento
+    ''' <summary>
+    ''' Esegue azione e restituisce il massimo della barra di Messaggi vista aperta nel frattempo (0 se mai).
+    ''' </summary>
+    Function Visto(ByVal azione As Action) As Integer
+        Dim massimo, fine As Integer
+        Dim osservatore As New Threading.Thread(Sub()
+                                                    While Threading.Volatile.Read(fine) = 0
+                                                        Try
+                                                            For Each m In Application.OpenForms.OfType(Of Messaggi)()
+                                                                massimo = Math.Max(massimo, m.AvanzamentoCalcoli.Maximum)
+                                                            Next
+                                                        Catch ex As Exception
+                                                        End Try
+                                                    End While
+                                                End Sub)
+        osservatore.Start()
+        azione()
+        Threading.Volatile.Write(fine, 1)
+        osservatore.Join()
+        Assert.Empty(Application.OpenForms.OfType(Of Messaggi))
+        Return massimo
     End Function
 End Module
