@@ -110,6 +110,14 @@ Module Programma
                               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Un file in una cartella nuova e vuota: il dialogo di Mono si blocca creando le anteprime di
+    ''' altre immagini della cartella.
+    ''' </summary>
+    Function Temporaneo(ByVal nome As String) As String
+        Return IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, nome)
+    End Function
+
     Private ReadOnly TipoMessaggio As Type = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
 
     ''' <summary>

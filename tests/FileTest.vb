@@ -1,0 +1,86 @@
+''' <summary>
+''' File: Apri un'immagine, Salva con nome, Anteprima di stampa e Stampa sulla stampante PDF.
+''' </summary>
+Public Class FileTest
+
+    <Fact>
+    Sub ApriMostraUnImmagineOAvvisaSeNonLo()
+        Dim f = Pulita()
+        Dim immagine = Temporaneo("prova_apri.bmp")
+        Using b As New Bitmap(30, 20)
+            b.Save(immagine, Imaging.ImageFormat.Bmp)
+        End Using
+        RispondiFile(f.ApriGrafico, immagine)
+        Assert.Empty(Messaggi(Sub() f.Apri.PerformClick()))
+        Assert.Equal(New Size(30, 20), Form1.FinestraGrafico.PictureGrafico.Image.Size)
+
+        Dim testo = Temporaneo("prova_testo.bmp")
+        IO.File.WriteAllText(testo, "non sono un'immagine")
+        RispondiFile(f.ApriGrafico, testo)
+        Assert.Equal({"Il file che si è tentato di aprire non è un immagine"}, Messaggi(Sub() f.Apri.PerformClick()))
+    End Sub
+
+    <Fact>
+    Sub SalvaConNomeInBmpJpegEGif()
+        Dim f = Pulita()
+        Aggiungi("x")
+        For Each tipo In {1, 2, 3}
+            Dim file = Temporaneo("prova_grafico." & {"bmp", "jpg", "gif"}(tipo - 1))
+            RispondiFile(f.SalvaGrafico, file, tipo)
+            Assert.Empty(Messaggi(Sub() f.SalvaConNome.PerformClick()))
+            Using letta = Image.FromFile(file)
+                Assert.Equal({Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Gif}(tipo - 1).Guid, letta.RawFormat.Guid)
+                Assert.Equal(Form1.flag.Size, letta.Size)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Sub AnteprimaDiStampaConTitoloEGrafico()
+        Dim f = Pulita()
+        Aggiungi("x^2-1")
+        Dim pagina As Bitmap = Nothing
+        QuandoAperta(Of PrintPreviewDialog)(Sub(p)
+                                                For i = 1 To 200
+                                                    Application.DoEvents()
+                                                    Dim pagine = Interno(Of Printing.PreviewPageInfo())(p.PrintPreviewControl, "page_infos")
+                                                    If pagine IsNot Nothing Then pagina = New Bitmap(pagine(0).Image) : Exit For
+                                                    Threading.Thread.Sleep(20)
+                                                Next
+                                                p.Close()
+                                            End Sub)
+        Assert.Empty(Messaggi(Sub() f.AnteprimaStampa.PerformClick()))
+        Dim titolo = Enumerable.Range(150, 300).Sum(Function(x) Enumerable.Range(30, 20).Count(Function(y) pagina.GetPixel(x, y).GetBrightness() < 0.5))
+        Assert.True(titolo > 100)
+        Dim grafico = Enumerable.Range(0, Form1.larghezza).Sum(Function(x) Enumerable.Range(190, Form1.altezza).Count(Function(y) pagina.GetPixel(x, y).ToArgb() = Color.Red.ToArgb()))
+        Assert.True(grafico > 500)
+    End Sub
+
+    <Fact>
+    Sub StampaSullaStampantePdf()
+        Dim f = Pulita()
+        Aggiungi("x^2-1")
+        Dim cartella = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim prima = If(IO.Directory.Exists(cartella), IO.Directory.GetFiles(cartella, "*.pdf"), {})
+        QuandoAperto(f.DialogoStampaGrafici, Sub(d) Interno(Of Button)(d, "accept_button").PerformClick())
+        Assert.Empty(Messaggi(Sub() f.StampaGrafico.PerformClick()))
+        Dim nuovi As String() = {}
+        For i = 1 To 300
+            If IO.Directory.Exists(cartella) Then nuovi = IO.Directory.GetFiles(cartella, "*.pdf").Except(prima).ToArray()
+            If nuovi.Length > 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(500)
+        Dim pdf = Assert.Single(nuovi)
+        Dim testo = Esegui("pdftotext", """" & pdf & """ -")
+        Assert.Contains("delle funzioni: x^2-1 , nell'intervallo (-2 , 2)", testo)
+        Assert.Contains(" " & Form1.larghezza & " " & Form1.altezza & " ", Esegui("pdfimages", "-list """ & pdf & """"))
+    End Sub
+
+    Private Shared Function Esegui(ByVal comando As String, ByVal argomenti As String) As String
+        Dim p = Process.Start(New ProcessStartInfo(comando, argomenti) With {.RedirectStandardOutput = True, .UseShellExecute = False})
+        Dim uscita = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return Text.RegularExpressions.Regex.Replace(uscita, " +", " ")
+    End Function
+End Class
