@@ -292,6 +292,7 @@ Module Module1
                     ' Trim before the loop keeps a leading space from pushing the index below 1.
                     espressione = Left(espressione, indice1 - 1) & Right(espressione, Len(espressione) - indice1)
                     indice1 = indice1 - 2
+                    lunghezza = Len(espressione)
                 Case ".", ","
                     ' A separator right after a non-digit is dropped, so "2+.5" becomes "2+5". A
                     ' separator at the very start is kept.

@@ -37,7 +37,7 @@ Public Class AnalisiTest
         Aggiungi("x^2-1")
         Dim colore = Form1.FunctionColor(0)
         Dim prima = Scritti(Px(0) - 35, Py(-1), 30, 12)
-        Assert.Empty(Messaggi(Sub() f.Intersezioni.PerformClick()))
+        Assert.True(Visto(Sub() Assert.Empty(Messaggi(Sub() f.Intersezioni.PerformClick()))) > 0)
         Dim punti = DirectCast(Form1.IntersectAxis(0), Double())
         Assert.Equal(2, punti.Length)
         Assert.Equal(-1, punti(0), 2)
