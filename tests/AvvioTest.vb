@@ -15,6 +15,12 @@ Public Class AvvioTest
         Assert.Equal("Disegna derivate", f.DisegnaDerivata.Text)
         Assert.Equal("Attiva barre scorrimento grafico", Form1.FinestraGrafico.OnScroll.Text)
         Assert.StartsWith("Grafici 2D ver. 1.0.0.0", f.Text)
+        Assert.Equal(0, ParametriciVisibiliAllAvvio)
+        Assert.True(ElencoVisibileAllAvvio)
+        Assert.Equal(9, f.ToolBar1.Buttons.Count)
+        Assert.Same(f.IconePulsanti, f.ToolBar1.ImageList)
+        Assert.Equal(10, f.IconePulsanti.Images.Count)
+        Assert.Equal(Enumerable.Range(0, 9), f.ToolBar1.Buttons.Cast(Of ToolBarButton).Select(Function(b) b.ImageIndex))
     End Sub
 End Class
 

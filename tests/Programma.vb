@@ -9,6 +9,10 @@ Imports System.Reflection
 Module Programma
     Private Const Nascosti As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private avviato As Boolean
+    ''' <summary>
+    ''' Come si presentava il pannello appena avviato il programma (i test dopo lo cambiano).
+    ''' </summary>
+    Public ParametriciVisibiliAllAvvio As Integer, ElencoVisibileAllAvvio As Boolean
 
     ''' <summary>
     ''' La finestra principale: l'istanza predefinita Form1 che My.MyApplication.OnCreateMainForm
@@ -22,6 +26,9 @@ Module Programma
             Dim finestra As Form = GetType(Global.Grafici_2D.My.MyApplication).GetProperty("MainForm", Nascosti).GetValue(app)
             finestra.Show()
             Application.DoEvents()
+            Dim f = Global.Grafici_2D.My.MyProject.Forms.Form1
+            ParametriciVisibiliAllAvvio = {f.XtLabel, f.XtBox, f.YtLabel, f.YtBox, f.TLabel, f.TminBox, f.TmaxBox}.Where(Function(c) c.Visible).Count()
+            ElencoVisibileAllAvvio = f.FunzioniInserite.Visible
         End If
         Return Global.Grafici_2D.My.MyProject.Forms.Form1
     End Function
