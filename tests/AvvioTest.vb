@@ -40,7 +40,9 @@ Public Class FinestreTest
         grafico.Hide()
         Form1.flag = Nothing
         Assert.Empty(Messaggi(Sub() f.FinestraStudio.PerformClick()))
-        Assert.True(grafico.Visible)
+        Dim visibile = grafico.Visible
+        grafico.Show()
+        Assert.True(visibile)
         Assert.Same(grafico, f.ActiveMdiChild)
         Assert.Same(Form1.flag, grafico.PictureGrafico.Image)
         Assert.True(Passa(Form1.FunctionColor(0), 1, 1))

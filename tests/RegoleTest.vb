@@ -43,6 +43,7 @@ Public Class RegoleTest
         Assert.Equal(-Math.Pow(2, 1 / 3), valore("x^(1/3)", -2), 12)
         Assert.Equal(2000, valore("2e3", 0))
         Assert.Equal(0.03, valore("1,5e-2*2", 0), 12)
+        Assert.Equal(2, valore("sqrt(x)", 4))
         Assert.True(Double.IsNaN(valore("sqrt(x)", -2)))
         Assert.True(Double.IsNaN(valore("ln(x)", -2)))
         Assert.Equal("Non un numero reale", CalcolaOrdinata("(-4)^(1/2)", 0, 1))
