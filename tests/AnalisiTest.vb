@@ -19,7 +19,6 @@ Public Class AnalisiTest
     Sub MassimiEMinimiTrovaESegnaIlMinimoOppureAvvisa()
         Dim f = Pulita()
         Aggiungi("x^2-1")
-        Dim colore = Form1.FunctionColor(0)
         Dim prima = Scritti(Px(0) + 2, Py(-1) + 2, 60, 10)
         Assert.Empty(Messaggi(Sub() f.Massimi.PerformClick()))
         Assert.Equal(1, Form1.MaxMin(0).Length)
@@ -35,15 +34,14 @@ Public Class AnalisiTest
     Sub IntersezioniConGliAssiTrovaESegnaIPunti()
         Dim f = Pulita()
         Aggiungi("x^2-1")
-        Dim colore = Form1.FunctionColor(0)
-        Dim prima = Scritti(Px(0) - 35, Py(-1), 30, 12)
+        Dim prima = {Scritti(Px(0) - 35, Py(-1), 30, 12), Scritti(Px(1), Py(0) - 10, 40, 10)}
         Assert.True(Visto(Sub() Assert.Empty(Messaggi(Sub() f.Intersezioni.PerformClick()))) > 0)
         Dim punti = DirectCast(Form1.IntersectAxis(0), Double())
         Assert.Equal(2, punti.Length)
         Assert.Equal(-1, punti(0), 2)
         Assert.Equal(1, punti(1), 2)
-        Assert.True(Scritti(Px(0) - 35, Py(-1), 30, 12) > prima + 10)
-        Assert.True(Scritti(Px(1), Py(0) - 10, 40, 10) > 10)
+        Assert.True(Scritti(Px(0) - 35, Py(-1), 30, 12) > prima(0) + 10)
+        Assert.True(Scritti(Px(1), Py(0) - 10, 40, 10) > prima(1) + 10)
     End Sub
 
     <Fact>

@@ -174,15 +174,8 @@ Module Programma
     ''' <summary>
     ''' Quanti pixel di flag hanno il colore dato.
     ''' </summary>
-    Function Pixel(ByVal colore As Color, Optional ByVal immagine As Bitmap = Nothing) As Integer
-        If immagine Is Nothing Then immagine = Form1.flag
-        Dim n As Integer
-        For x = 0 To immagine.Width - 1
-            For y = 0 To immagine.Height - 1
-                If immagine.GetPixel(x, y).ToArgb() = colore.ToArgb() Then n += 1
-            Next
-        Next
-        Return n
+    Function Pixel(ByVal colore As Color) As Integer
+        Return PixelIn(colore, 0, 0, Form1.flag.Width, Form1.flag.Height)
     End Function
 
     ''' <summary>
