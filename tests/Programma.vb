@@ -239,7 +239,9 @@ Module Avanzamento
     ''' </summary>
     Function Visto(ByVal azione As Action) As Integer
         Dim massimo, fine As Integer
+        Dim pronto As New Threading.ManualResetEventSlim()
         Dim osservatore As New Threading.Thread(Sub()
+                                                    pronto.Set()
                                                     While Threading.Volatile.Read(fine) = 0
                                                         Try
                                                             For Each m In Application.OpenForms.OfType(Of Messaggi)()
@@ -250,6 +252,7 @@ Module Avanzamento
                                                     End While
                                                 End Sub)
         osservatore.Start()
+        pronto.Wait()
         azione()
         Threading.Volatile.Write(fine, 1)
         osservatore.Join()
