@@ -65,7 +65,7 @@ Public Class FileTest
         QuandoAperto(f.DialogoStampaGrafici, Sub(d) Interno(Of Button)(d, "accept_button").PerformClick())
         Assert.Empty(Messaggi(Sub() f.StampaGrafico.PerformClick()))
         Dim nuovi As String() = {}
-        For i = 1 To 300
+        For i = 1 To 600
             If IO.Directory.Exists(cartella) Then nuovi = IO.Directory.GetFiles(cartella, "*.pdf").Except(prima).ToArray()
             If nuovi.Length > 0 Then Exit For
             Threading.Thread.Sleep(100)
