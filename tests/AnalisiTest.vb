@@ -86,7 +86,7 @@ Public Class AnalisiTest
         Assert.False(Passa(colore, 1.5, 0))
 
         f.XtBox.Text = "1,5*cos(b)"
-        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.XtBox, {EventArgs.Empty})
+        Evento(f.XtBox, "OnLostFocus", EventArgs.Empty)
         Premi(f.DisegnaGrafico)
         Assert.True(Passa(colore, 1.5, 0))
 

@@ -1,17 +1,11 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' File > Impostazioni grafico (e doppio clic sul grafico): la finestra Dati_grafico.
 ''' </summary>
 Public Class ImpostazioniTest
 
-    Private Shared Sub Evento(ByVal controllo As Control, ByVal nome As String)
-        GetType(Control).GetMethod(nome, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(controllo, {EventArgs.Empty})
-    End Sub
-
     Private Shared Sub Scrivi(ByVal casella As TextBox, ByVal testo As String)
         casella.Text = testo
-        Evento(casella, "OnLostFocus")
+        Evento(casella, "OnLostFocus", EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -54,8 +48,7 @@ Public Class ImpostazioniTest
                                           Scrivi(dati.Xmax, "2")
                                           dati.Fine.PerformClick()
                                       End Sub)
-        Dim doppioClic = GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Messaggi(Sub() doppioClic.Invoke(Form1.FinestraGrafico.PictureGrafico, {EventArgs.Empty}))
+        Messaggi(Sub() Evento(Form1.FinestraGrafico.PictureGrafico, "OnDoubleClick", EventArgs.Empty))
         Assert.False(d.Visible)
         Assert.Equal(coloreX.ToArgb(), d.ColoreX.BackColor.ToArgb())
         Assert.Equal(-2, Form1.XlimMin)
@@ -70,7 +63,7 @@ Public Class ImpostazioniTest
         QuandoAperta(Of Dati_grafico)(
             Sub(d)
                 d.CheckBoxGriglia.Checked = False
-                Evento(d.CheckBoxGriglia, "OnClick")
+                Evento(d.CheckBoxGriglia, "OnClick", EventArgs.Empty)
                 Assert.True(Form1.GrigliaOn)
                 d.TabControl1.SelectedIndex = 1
                 RispondiColore(d.AssiColor, Color.Green) : d.GridColorButton.PerformClick()
@@ -89,10 +82,10 @@ Public Class ImpostazioniTest
 
                 d.RisoluzioneX.Text = "0,1"
                 d.CheckBoxRisol.Checked = False
-                Evento(d.CheckBoxRisol, "OnClick")
+                Evento(d.CheckBoxRisol, "OnClick", EventArgs.Empty)
                 Assert.Equal(4 / Form1.larghezza, CDbl(d.RisoluzioneX.Text), 9)
                 Assert.False(d.RisoluzioneX.Enabled Or d.RisoluzioneY.Enabled)
-                Evento(d.CheckBoxRisol, "OnClick")
+                Evento(d.CheckBoxRisol, "OnClick", EventArgs.Empty)
                 Assert.True(d.RisoluzioneX.Enabled)
                 Assert.Equal({"Risoluzione troppo bassa. Impostarne un'altra"}, Messaggi(Sub() Scrivi(d.RisoluzioneY, "0,00000001")))
                 Assert.Equal(0.000001, CDbl(d.RisoluzioneY.Text))
@@ -109,7 +102,7 @@ Public Class ImpostazioniTest
         Finally
             QuandoAperta(Of Dati_grafico)(
                 Sub(d)
-                    Evento(d.CheckBoxGriglia, "OnClick")
+                    Evento(d.CheckBoxGriglia, "OnClick", EventArgs.Empty)
                     d.TabControl1.SelectedIndex = 1
                     RispondiColore(d.AssiColor, Color.White) : d.ColoreSfondoGrafico.PerformClick()
                     d.IntervalliX.Text = "10"

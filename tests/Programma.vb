@@ -53,7 +53,14 @@ Module Programma
     ''' Un clic su un pulsante della barra, per la stessa via di ToolBar.ButtonClick.
     ''' </summary>
     Sub Premi(ByVal pulsante As ToolBarButton)
-        GetType(ToolBar).GetMethod("OnButtonClick", Nascosti).Invoke(pulsante.Parent, {New ToolBarButtonClickEventArgs(pulsante)})
+        Evento(pulsante.Parent, "OnButtonClick", New ToolBarButtonClickEventArgs(pulsante))
+    End Sub
+
+    ''' <summary>
+    ''' Fa scattare un evento del controllo per la via di Windows Forms (OnLostFocus, OnMouseDown, ...).
+    ''' </summary>
+    Sub Evento(ByVal controllo As Control, ByVal nome As String, ByVal argomenti As EventArgs)
+        controllo.GetType().GetMethod(nome, Nascosti).Invoke(controllo, {argomenti})
     End Sub
 
     ''' <summary>

@@ -106,11 +106,11 @@ Public Class ZoomTest
         Assert.True(PixelIn(Color.Black, 0, riga, Form1.Xassi - 10, 1) = 0)
     End Sub
 
-    Private Shared Sub Mouse(ByVal area As Control, ByVal evento As String, ByVal x As Integer, ByVal y As Integer)
-        GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(area, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    Private Shared Sub Mouse(ByVal area As Control, ByVal nome As String, ByVal x As Integer, ByVal y As Integer)
+        Evento(area, nome, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
     End Sub
 
     Private Shared Sub Scorri(ByVal barra As ScrollBar, ByVal tipo As ScrollEventType)
-        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(barra, {New ScrollEventArgs(tipo, barra.Value)})
+        Evento(barra, "OnScroll", New ScrollEventArgs(tipo, barra.Value))
     End Sub
 End Class
