@@ -617,7 +617,7 @@ ExitF:
                                     ordinate = 0
                                 End If
                             Else
-                                errore = "Non un numero reale"
+                                errore = Double.NaN
                                 indice1 = Len(str) + 1
                             End If
                         Case "*", "/"
@@ -645,7 +645,7 @@ ExitF:
                                     End If
                                     prodTemp = 0
                                 Else
-                                    errore = "Non un numero reale"
+                                    errore = Double.NaN
                                     sumParz = ordinate
                                     ordinate = prodTemp
 
@@ -654,9 +654,9 @@ ExitF:
                             Else
                                 stringheA = Right(str, Len(str) - indice1)
                                 ' The nested text is evaluated twice. The first call only screens
-                                ' for the error text; the second supplies the value and sets
+                                ' for a value that is not real (NaN); the second supplies it and sets
                                 ' indice.
-                                If Not (CalcolaOrdinata(stringheA, ascissa, indice) = "Non un numero reale") Then
+                                If Not Double.IsNaN(CalcolaOrdinata(stringheA, ascissa, indice)) Then
                                     prodTemp = CalcolaOrdinata(stringheA, ascissa, indice)
                                     indice1 = indice + indice1
                                     analisi = Right(Left(str, indice1), 1)
@@ -671,7 +671,7 @@ ExitF:
                                     End If
 
                                 Else
-                                    errore = "Non un numero reale"
+                                    errore = Double.NaN
                                     indice1 = Len(str) + 1
                                 End If
                             End If
@@ -693,7 +693,7 @@ ExitF:
                                     ordinate = 0
                                 End If
                             Else
-                                errore = "Non un numero reale"
+                                errore = Double.NaN
                                 indice1 = Len(str) + 1
                             End If
                     End Select
@@ -764,12 +764,12 @@ ExitF:
                                     ' operator will add this value.
                                     If indice1 >= Len(str) + 1 Then sumAll = sumAll + ordinate
                                 Else
-                                    errore = "Non un numero reale"
+                                    errore = Double.NaN
                                     indice1 = Len(str) + 1
                                 End If
                             Else
                                 ' With an even reduced denominator, as in 1/2, only a base of 0 or
-                                ' more is raised. Otherwise the result is "Non un numero reale"
+                                ' more is raised. Otherwise the result is NaN
                                 ' and the scan stops.
                                 If Not Double.IsNaN(ordinateA) And ordinate >= 0 Then
                                     If Not segnoPrec = "-" Then ordinate = ordinate ^ (CType(ordinateA, Double))
@@ -786,7 +786,7 @@ ExitF:
                                     End If
                                     If indice1 >= Len(str) + 1 Then sumAll = sumAll + ordinate
                                 Else
-                                    errore = "Non un numero reale"
+                                    errore = Double.NaN
                                     indice1 = Len(str) + 1
                                 End If
                             End If

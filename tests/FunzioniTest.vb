@@ -28,6 +28,15 @@ Public Class FunzioniTest
     End Sub
 
     <Fact>
+    Sub AggiungiRadiceQuadrataDisegnaSoloDoveEReale()
+        Dim f = Pulita()
+        Assert.Empty(Aggiungi("x^(1/2)"))
+        Assert.Equal({"x^(1/2)"}, f.FunzioniInserite.Items.Cast(Of String).ToArray())
+        Assert.True(Passa(Form1.FunctionColor(0), 1, 1))
+        Assert.Equal(0, PixelIn(Form1.FunctionColor(0), Px(-1) - 2, 0, 5, Form1.altezza))
+    End Sub
+
+    <Fact>
     Sub AggiungiEspressioneErrataMostraMessaggioENonAggiunge()
         Dim f = Pulita()
         Dim testi = Aggiungi("2**x")

@@ -46,7 +46,10 @@ Public Class RegoleTest
         Assert.Equal(2, valore("sqrt(x)", 4))
         Assert.True(Double.IsNaN(valore("sqrt(x)", -2)))
         Assert.True(Double.IsNaN(valore("ln(x)", -2)))
-        Assert.Equal("Non un numero reale", CalcolaOrdinata("(-4)^(1/2)", 0, 1))
+        Assert.Equal(2, valore("2*((x-1)^(1/2))", 2))
+        For Each espressione In {"(-4)^(1/2)", "x^0,5", "(sqrt(x))", "2*((x-1)^(1/2))"}
+            Assert.True(Double.IsNaN(valore(espressione, -1)), espressione)
+        Next
     End Sub
 
     <Fact>
