@@ -114,9 +114,13 @@ Module Programma
     End Sub
 
     ''' <summary>
-    ''' Scrive il nome del file, sceglie il tipo e preme il pulsante Salva/Apri del dialogo.
+    ''' Scrive il nome del file, sceglie il tipo e preme il pulsante Salva/Apri del dialogo. Il dialogo
+    ''' si apre in una cartella vuota, non in quella del file di prima: Mono si blocca se lo si chiude
+    ''' mentre crea le anteprime delle immagini della cartella.
     ''' </summary>
     Sub RispondiFile(ByVal dialogo As FileDialog, ByVal percorso As String, Optional ByVal tipo As Integer = 1)
+        dialogo.FileName = ""
+        dialogo.InitialDirectory = IO.Path.GetDirectoryName(Temporaneo("vuota"))
         QuandoAperto(dialogo, Sub(d)
                                   Interno(Of ComboBox)(d, "fileTypeComboBox").SelectedIndex = tipo - 1
                                   Interno(Of ComboBox)(d, "fileNameComboBox").Text = percorso
