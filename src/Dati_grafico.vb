@@ -186,7 +186,7 @@ Public Class Dati_grafico
         ColoreYDefault = ColoreY.BackColor
         GridColorDefault = GridColor.BackColor
         ColoreSfondoDefault = SfondoGrafico.BackColor
-        immagine = Form1.SfondoGrafico
+        immagine = New Bitmap(Form1.SfondoGrafico)
         CheckBoxRisolState = CheckBoxRisol.Checked
     End Sub
 

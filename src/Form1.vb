@@ -67,7 +67,7 @@ Public Class Form1
             FinestraDatiGrafico.Xmin.Text = ZoomXY(0) * (XlimMax - XlimMin) / (larghezza) + XlimMin
             FinestraDatiGrafico.Ymax.Text = ZoomXY(1) * (YlimMin - YlimMax) / (altezza) + YlimMax
             FinestraDatiGrafico.RisoluzioneX.Text = (FinestraDatiGrafico.Xmax.Text - FinestraDatiGrafico.Xmin.Text) / larghezza
-            FinestraDatiGrafico.RisoluzioneY.Text = (FinestraDatiGrafico.Ymin.Text - FinestraDatiGrafico.Ymax.Text) / altezza
+            FinestraDatiGrafico.RisoluzioneY.Text = (FinestraDatiGrafico.Ymax.Text - FinestraDatiGrafico.Ymin.Text) / altezza
             Xrisol = CDbl(FinestraDatiGrafico.RisoluzioneX.Text)
             Yrisol = CDbl(FinestraDatiGrafico.RisoluzioneY.Text)
             XlimMin = FinestraDatiGrafico.Xmin.Text
@@ -243,7 +243,7 @@ Public Class Form1
         For FunctionCont = 0 To NumeroFunzione - 1                      'ciclo for per l'"ennesima" funzione
             '*****************************************************************
             ReDim FunctionValue(util)
-            ReDim IntersectXaxisValue(0)
+            IntersectXaxisValue = Nothing
             cont = 0
             ReDim DerivFunctionValue(util - 1)
 
@@ -1187,8 +1187,7 @@ Public Class Form1
             MsgBox("Nessun grafico da salvare")
         Else
             SalvaGrafico.Filter = "Immagine Bitmap  (*.bmp)|*.bmp|Immagine Jpeg (*.jpg)|*.jpg|Immagine GIF (*.gif)|*.gif|Documento rich text (*.rtf)|*.rtf"
-            SalvaGrafico.ShowDialog()
-            If SalvaGrafico.FileName <> "" Then
+            If SalvaGrafico.ShowDialog() = DialogResult.OK Then
                 mystream = SalvaGrafico.OpenFile
                 Select Case SalvaGrafico.FilterIndex
                     Case 1
@@ -1211,8 +1210,7 @@ fineSalva:
         Dim cont As Integer
         If Espressioni Is Nothing Then Exit Sub
         SalvaGrafico.Filter = "Espressioni  (*.gab)|*.gab"
-        SalvaGrafico.ShowDialog()
-        If SalvaGrafico.FileName() <> "" Then
+        If SalvaGrafico.ShowDialog() = DialogResult.OK Then
             For cont = 0 To Espressioni.Length - 2
                 My.Computer.FileSystem.WriteAllText(SalvaGrafico.FileName, Espressioni(cont) & ";", cont <> 0)
             Next

@@ -404,6 +404,7 @@ Module Module2
     Public Sub CaricaEtichetteFom1()
         Form1.Nuovo.Text = Ng
         Form1.Apri.Text = Afg
+        Form1.MenuItem2.Text = SaGrafici
         Form1.SalvaConNome.Text = ScnGrafici
         Form1.StampaGrafico.Text = StGrafici
         Form1.AnteprimaStampa.Text = AstGrafici

@@ -42,6 +42,11 @@ Public Class AnalisiTest
         Assert.Equal(1, punti(1), 2)
         Assert.True(Scritti(Px(0) - 35, Py(-1), 30, 12) > prima(0) + 10)
         Assert.True(Scritti(Px(1), Py(0) - 10, 40, 10) > prima(1) + 10)
+        Pulita()
+        Aggiungi("x^2+1")
+        Dim origine = Scritti(Px(0), Py(0) - 10, 40, 10)
+        Assert.Equal({"Non sono presenti intersezioni nell'intervallo specificato"}, Messaggi(Sub() f.Intersezioni.PerformClick()))
+        Assert.Equal(origine, Scritti(Px(0), Py(0) - 10, 40, 10))
     End Sub
 
     <Fact>

@@ -21,17 +21,24 @@ Public Class FileTest
     End Sub
 
     <Fact>
-    Sub SalvaConNomeInBmpJpegEGif()
+    Sub SalvaConNomeInBmpJpegEGifEAnnullaNonScrive()
         Dim f = Pulita()
         Aggiungi("x")
+        Dim file = ""
         For Each tipo In {1, 2, 3}
-            Dim file = Temporaneo("prova_grafico." & {"bmp", "jpg", "gif"}(tipo - 1))
+            file = Temporaneo("prova_grafico." & {"bmp", "jpg", "gif"}(tipo - 1))
             RispondiFile(f.SalvaGrafico, file, tipo)
             Assert.Empty(Messaggi(Sub() f.SalvaConNome.PerformClick()))
             Using letta = Image.FromFile(file)
                 Assert.Equal({Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Gif}(tipo - 1).Guid, letta.RawFormat.Guid)
                 Assert.Equal(Form1.flag.Size, letta.Size)
             End Using
+        Next
+        IO.File.Delete(file) ' la sua cartella, in cui il dialogo si riapre, resta vuota
+        For Each comando In {f.SalvaConNome, f.SalvaExpr}
+            QuandoAperto(f.SalvaGrafico, Sub(d) Interno(Of Button)(d, "cancelButton").PerformClick())
+            Assert.Empty(Messaggi(Sub() comando.PerformClick()))
+            Assert.False(IO.File.Exists(file), comando.Text)
         Next
     End Sub
 

@@ -36,6 +36,9 @@ Public Class ImpostazioniTest
         Dim d = Form1.FinestraDatiGrafico
         Dim coloreX = d.ColoreX.BackColor
         QuandoAperta(Of Dati_grafico)(Sub(dati)
+                                          dati.TabControl1.SelectedIndex = 1
+                                          RispondiColore(dati.AssiColor, Color.Yellow)
+                                          dati.ColoreSfondoGrafico.PerformClick()
                                           dati.TabControl1.SelectedIndex = 2
                                           RispondiColore(dati.AssiColor, Color.Blue)
                                           dati.Xcolor.PerformClick()
@@ -52,6 +55,8 @@ Public Class ImpostazioniTest
         Assert.False(d.Visible)
         Assert.Equal(coloreX.ToArgb(), d.ColoreX.BackColor.ToArgb())
         Assert.Equal(-2, Form1.XlimMin)
+        Premi(f.DisegnaGrafico)
+        Assert.Equal(Color.White.ToArgb(), Form1.flag.GetPixel(5, 5).ToArgb())
     End Sub
 
     <Fact>

@@ -52,6 +52,7 @@ Public Class ZoomTest
         Premi(f.ZoomFinestra)
         Assert.Equal({-1, 1, -1, 1}, {Form1.XlimMin, Form1.XlimMax, Form1.YlimMin, Form1.YlimMax}.Select(Function(v) Math.Round(v, 2)))
         Assert.False(Form1.ZoomRequest)
+        Assert.Equal(Form1.risoluzione(Form1.Xrisol), Form1.risoluzione(Form1.Yrisol))
         Assert.Equal(1, CDbl(Form1.Funzioni(0)(0)), 1)
     End Sub
 
