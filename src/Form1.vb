@@ -723,7 +723,7 @@ Public Class Form1
 
             Case 8      'Disegna il grafico
 
-                If FinestraGrafico.Text = "" Then
+                If FinestraGrafico.Text = "" Or FinestraGrafico.IsDisposed Then 'sotto Mono una finestra chiusa conserva il titolo
                     FinestraGrafico = New FormStudio()
                     FinestraGrafico.MdiParent = Me
                     FinestraGrafico.Text = "Grafici funzioni in elenco"
@@ -743,11 +743,11 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        FinestraGrafico.MdiParent = Me ' rende il form finestra figlio di questo form
         AggiornaLingua(My.Computer.Info.InstalledUICulture.EnglishName)
         CaricaEtichetteFom1()
         CaricaEtichetteDATIGRAFICO(FinestraDatiGrafico)
         CaricaEtichetteFormStudio(FinestraGrafico)
+        FinestraGrafico.MdiParent = Me ' rende il form finestra figlio di questo form (dopo le etichette: sotto Mono il figlio ingrandito mostra il menu come è ora)
         FinestraGrafico.Text = "Grafici funzioni in elenco"
         FinestraGrafico.Show()
         larghezza = FinestraGrafico.PictureGrafico.Width                    'Memorizza la larghezza di PictureBox 
@@ -874,6 +874,7 @@ Public Class Form1
         If valore1 <> "" Then                  'se la funzione non è vuota 
             If (Form2.TextBox1.Text <> "") And Not FunzioniInserite.Items.Contains(valore1) Then       'Se valore1 non è nell'elenco della checklistbox
                 FunzioniInserite.Items.Add(Trim(valore1), CheckState.Checked)
+                FunzioniInserite.Refresh() 'sotto Mono la nuova riga appare senza spunta finché l'elenco non viene ridisegnato
                 EspressioniChecked = FunzioniInserite
                 ReDim Preserve Espressioni(FunzioniInserite.Items.Count)    'aggiunge un elemento a espressioni
                 Espressioni(FunzioniInserite.Items.Count - 1) = FunzioniInserite.Items(FunzioniInserite.Items.Count - 1)
@@ -1003,7 +1004,7 @@ Public Class Form1
     End Function
 
     Private Sub Nuovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Nuovo.Click
-        If FinestraGrafico.Text = "" Then
+        If FinestraGrafico.Text = "" Or FinestraGrafico.IsDisposed Then 'sotto Mono una finestra chiusa conserva il titolo
             FinestraGrafico = New FormStudio()
             FinestraGrafico.MdiParent = Me
             FinestraGrafico.Text = "Grafici funzioni in elenco"
@@ -1026,10 +1027,12 @@ Public Class Form1
         End If
     End Sub
     Private Sub StampaGrafico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StampaGrafico.Click
+        Dim stampa As Printing.PrintController = GraficoDaStampare.PrintController
         DialogoStampaGrafici.Document = GraficoDaStampare
         If DialogoStampaGrafici.ShowDialog() = DialogResult.OK Then
             GraficoDaStampare.Print()
         End If
+        GraficoDaStampare.PrintController = stampa 'sotto Mono il dialogo di stampa lascia al documento il proprio controller e l'anteprima stamperebbe
     End Sub
     Private Sub GraficoDaStampare_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles GraficoDaStampare.PrintPage
         Dim carattere As New Font("Times New Roman", 12)
@@ -1070,7 +1073,7 @@ Public Class Form1
         Me.Close()
     End Sub
     Private Sub GraficiWndow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FinestraStudio.Click
-        If FinestraGrafico.Text = "" Then
+        If FinestraGrafico.Text = "" Or FinestraGrafico.IsDisposed Then 'sotto Mono una finestra chiusa conserva il titolo
             FinestraGrafico = New FormStudio()
             FinestraGrafico.MdiParent = Me
             FinestraGrafico.Text = "Grafici funzioni in elenco"
@@ -1255,6 +1258,7 @@ fineSalva:
         If s <> "" Then
             If Not FunzioniInserite.Items.Contains(s) Then       'Se s non è nell'elenco della checklistbox
                 FunzioniInserite.Items.Add(Trim(s), CheckState.Checked)
+                FunzioniInserite.Refresh() 'sotto Mono la nuova riga appare senza spunta finché l'elenco non viene ridisegnato
                 EspressioniChecked = FunzioniInserite
                 ReDim Preserve Espressioni(FunzioniInserite.Items.Count)    'aggiunge un elemento a espressioni
                 Espressioni(FunzioniInserite.Items.Count - 1) = FunzioniInserite.Items(FunzioniInserite.Items.Count - 1)

@@ -49,6 +49,23 @@ Public Class FinestreTest
     End Sub
 
     <Fact>
+    Sub GraficoChiusoNuovoEFinestreLoRifanno()
+        Dim f = Pulita()
+        Aggiungi("x")
+        Dim chiusa = Form1.FinestraGrafico
+        chiusa.Close()
+        f.Nuovo.PerformClick()
+        Assert.NotSame(chiusa, Form1.FinestraGrafico)
+        Assert.True(Form1.FinestraGrafico.Visible)
+        Form1.FinestraGrafico.Close()
+        Assert.Empty(Messaggi(Sub() f.FinestraStudio.PerformClick()))
+        Assert.True(Form1.FinestraGrafico.Visible And Not Form1.FinestraGrafico.IsDisposed)
+        Assert.Same(f, Form1.FinestraGrafico.MdiParent)
+        Assert.Same(Form1.flag, Form1.FinestraGrafico.PictureGrafico.Image)
+        Assert.True(Passa(Form1.FunctionColor(0), 1, 1))
+    End Sub
+
+    <Fact>
     Sub InformazioniSuMostraTitoloEVersione()
         Dim f = Principale()
         f.About.PerformClick()

@@ -46,43 +46,71 @@ Public Class FileTest
     Sub AnteprimaDiStampaConTitoloEGrafico()
         Dim f = Pulita()
         Aggiungi("x^2-1")
-        Dim pagina As Bitmap = Nothing
-        QuandoAperta(Of PrintPreviewDialog)(Sub(p)
-                                                For i = 1 To 200
-                                                    Application.DoEvents()
-                                                    Dim pagine = Interno(Of Printing.PreviewPageInfo())(p.PrintPreviewControl, "page_infos")
-                                                    If pagine IsNot Nothing Then pagina = New Bitmap(pagine(0).Image) : Exit For
-                                                    Threading.Thread.Sleep(20)
-                                                Next
-                                                p.Close()
-                                            End Sub)
-        Assert.Empty(Messaggi(Sub() f.AnteprimaStampa.PerformClick()))
+        Dim pagina = Anteprima(f)
         Dim titolo = Enumerable.Range(150, 300).Sum(Function(x) Enumerable.Range(30, 20).Count(Function(y) pagina.GetPixel(x, y).GetBrightness() < 0.5))
         Assert.True(titolo > 100)
-        Dim grafico = Enumerable.Range(0, Form1.larghezza).Sum(Function(x) Enumerable.Range(190, Form1.altezza).Count(Function(y) pagina.GetPixel(x, y).ToArgb() = Color.Red.ToArgb()))
-        Assert.True(grafico > 500)
+        Assert.True(Rossi(pagina) > 500)
     End Sub
 
     <Fact>
-    Sub StampaSullaStampantePdf()
+    Sub StampaSullaStampantePdfPoiAnteprimaSenzaStampare()
         Dim f = Pulita()
         Aggiungi("x^2-1")
-        Dim cartella = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Dim prima = If(IO.Directory.Exists(cartella), IO.Directory.GetFiles(cartella, "*.pdf"), {})
+        Dim prima = Stampati()
         QuandoAperto(f.DialogoStampaGrafici, Sub(d) Interno(Of Button)(d, "accept_button").PerformClick())
         Assert.Empty(Messaggi(Sub() f.StampaGrafico.PerformClick()))
-        Dim nuovi As String() = {}
-        For i = 1 To 600
-            If IO.Directory.Exists(cartella) Then nuovi = IO.Directory.GetFiles(cartella, "*.pdf").Except(prima).ToArray()
-            If nuovi.Length > 0 Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
+        Dim nuovi = PdfNuovi(prima, 600)
         Threading.Thread.Sleep(500)
         Dim pdf = Assert.Single(nuovi)
         Dim testo = Esegui("pdftotext", """" & pdf & """ -")
         Assert.Contains("delle funzioni: x^2-1 , nell'intervallo (-2 , 2)", testo)
         Assert.Contains(" " & Form1.larghezza & " " & Form1.altezza & " ", Esegui("pdfimages", "-list """ & pdf & """"))
+        Assert.True(Rossi(Anteprima(f)) > 500)
+        Assert.Empty(PdfNuovi(Stampati(), 50))
     End Sub
+
+    ''' <summary>
+    ''' File > Anteprima di stampa: la prima pagina che mostra; poi la chiude.
+    ''' </summary>
+    Private Shared Function Anteprima(ByVal f As Form1) As Bitmap
+        Dim pagina As Bitmap = Nothing
+        QuandoAperta(Of PrintPreviewDialog)(Sub(p)
+                                                For i = 1 To 200
+                                                    Application.DoEvents()
+                                                    Dim pagine = Interno(Of Printing.PreviewPageInfo())(p.PrintPreviewControl, "page_infos")
+                                                    If pagine IsNot Nothing AndAlso pagine.Length > 0 Then pagina = New Bitmap(pagine(0).Image) : Exit For
+                                                    Threading.Thread.Sleep(20)
+                                                Next
+                                                p.Close()
+                                            End Sub)
+        Assert.Empty(Messaggi(Sub() f.AnteprimaStampa.PerformClick()))
+        Return pagina
+    End Function
+
+    ''' <summary>
+    ''' I pixel rossi del grafico, che la pagina porta da y=190.
+    ''' </summary>
+    Private Shared Function Rossi(ByVal pagina As Bitmap) As Integer
+        Return Enumerable.Range(0, Form1.larghezza).Sum(Function(x) Enumerable.Range(190, Form1.altezza).Count(Function(y) pagina.GetPixel(x, y).ToArgb() = Color.Red.ToArgb()))
+    End Function
+
+    Private Shared Function Stampati() As String()
+        Dim cartella = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Return If(IO.Directory.Exists(cartella), IO.Directory.GetFiles(cartella, "*.pdf"), {})
+    End Function
+
+    ''' <summary>
+    ''' I PDF stampati oltre a quelli di prima, attesi al più decimi di secondo.
+    ''' </summary>
+    Private Shared Function PdfNuovi(ByVal prima As String(), ByVal decimi As Integer) As String()
+        Dim trovati As String() = {}
+        For i = 1 To decimi
+            trovati = Stampati().Except(prima).ToArray()
+            If trovati.Length > 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return trovati
+    End Function
 
     Private Shared Function Esegui(ByVal comando As String, ByVal argomenti As String) As String
         Dim p = Process.Start(New ProcessStartInfo(comando, argomenti) With {.RedirectStandardOutput = True, .UseShellExecute = False})
