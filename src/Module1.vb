@@ -495,8 +495,8 @@ ExitF:
 
 
     ''' <summary>
-    ''' Evaluates the normalised formula str at x = ascissa and returns the value as text, or "Non
-    ''' un numero reale". Finished additive terms collect in sumAll and a running product or
+    ''' Evaluates the normalised formula str at x = ascissa and returns the value as text, NaN where
+    ''' it is not a real number. Finished additive terms collect in sumAll and a running product or
     ''' quotient in sumParz. The current operand is in ordinate and the operand just read is in
     ''' prodPartiz. sign is the pending operator and segnoPrec is the one before it. When the call
     ''' starts after a "(", indice reports how far it read.
