@@ -71,11 +71,11 @@ Module Module1
         indice = 1
         indice1 = 1
         indiceTotDecimali = 1
-        ' parteIntera holds Int of the number, which is its floor, kept as text for the
-        ' concatenations below.
-        parteIntera = Int(num)
+        ' parteIntera holds the digits before the comma with their sign, the integer part
+        ' truncated toward zero ("-0" for -0,1666…), kept as text for the concatenations below.
+        parteIntera = Split(num, ",")(0)
         EvidPer = CType(np - Fix(np), String)
-        If parteIntera < 0 Then
+        If np < 0 Then
             ' A negative fraction prints with a leading "-". It is removed so the slicing below
             ' works the same as for a positive one.
             EvidPer = Right(EvidPer, EvidPer.Length - 1)
@@ -221,13 +221,13 @@ Module Module1
                     stringhe = temporaneo2
                     Resto1 = temporaneo3
                     ConvertiDaDecimale_aFrazione(temporaneo, temporaneo2, temporaneo3)
-                    stringhe = CDec(stringhe) * temporaneo2
-                    temporaneo = Resto1 * temporaneo3
+                    stringhe = CDec(stringhe) * temporaneo3
+                    temporaneo = Resto1 * temporaneo2
                 Else
                     If (Not indice1) Then
                         ConvertiDaDecimale_aFrazione(temporaneo, temporaneo2, temporaneo3)
 
-                        stringhe = CDec(stringhe) * temporaneo2 : temporaneo = temporaneo3
+                        stringhe = CDec(stringhe) * temporaneo3 : temporaneo = temporaneo2
                     Else
                         ' Here only the numerator has a decimal. "1,5/2" gives 15/10, and the
                         ' denominator becomes 10 * 2 = 20, so the result is 15/20.
@@ -1414,6 +1414,12 @@ Exitf:
                             Else
                                 termFun = "(" & termFun & ")"
                             End If
+                            ' A "-" before the group is folded into it, as for a number, unless a
+                            ' power follows.
+                            If sign = "-" And Not Right(Left(str, indice1 + 1), 1) = "^" Then
+                                termFun = ProdSimb("-1", termFun)
+                                derivataArg = ProdSimb("-1", derivataArg)
+                            End If
                         Else
                             prodPartiz = funzStr
                             partSign = "(" & CalcolaDerivataSimbolica(prodPartiz, indice, variabile) & ")"
@@ -1884,10 +1890,10 @@ Exitf:
                         subTemp = Right(funzStr, Len(funzStr) - 1)
                         derivataInt = CalcolaDerivataSimbolica(subTemp, indice, variabile)
                         If termFun = "" Then
-                            ' A "-" that opens the whole expression is folded into the function
-                            ' term. A doubled "--" from a negative derivative cancels, so
-                            ' "-cos(x)" gives "sin(x)".
-                            If sign = "-" And sumAll = "" Then
+                            ' A "-" before the function is folded into the function term. A
+                            ' doubled "--" from a negative derivative cancels, so "-cos(x)" gives
+                            ' "sin(x)".
+                            If sign = "-" Then
                                 termFun = "-" & argFun & "(" & subTemp & ")"
                                 derivataArg = "-" & ValutaDerivataFunzione(argFun, subTemp, derivataInt)
                                 If Left(derivataArg, 2) = "--" Then derivataArg = Right(derivataArg, Len(derivataArg) - 2)
@@ -1939,7 +1945,7 @@ Exitf:
                                     derivataArg = DivSimb(derivataArg, prodPartiz)
                                 End If
                                 If derivataArg = "" And Not partSign = "" Then
-                                    derivataArg = ProdSimb(termFun, DivSimb(partSign, "(" & prodPartiz & ")^2"))
+                                    derivataArg = ProdSimb("-" & termFun, DivSimb(partSign, "(" & prodPartiz & ")^2"))
                                 End If
                             End If
                             sumAll = SommaSimb(sumAll, derivataArg)
@@ -2270,16 +2276,16 @@ Exitf:
                 End If
             Case "Ln", "LN", "ln"
                 If derivataArgomento = "1" Then
-                    ValutaDerivataFunzione = "1/" & argomento
+                    ValutaDerivataFunzione = "1/(" & argomento & ")"
                 Else
                     ValutaDerivataFunzione = "(" & derivataArgomento & ")/(" & argomento & ")"
                 End If
             ' Log is base 10, hence the ln(10) in the denominator.
             Case "log", "Log", "LOG"
                 If derivataArgomento = "1" Then
-                    ValutaDerivataFunzione = "1/(ln(10)*" & argomento & ")"
+                    ValutaDerivataFunzione = "1/(ln(10)*(" & argomento & "))"
                 Else
-                    ValutaDerivataFunzione = "(" & derivataArgomento & ")/(ln(10)*" & argomento & ")"
+                    ValutaDerivataFunzione = "(" & derivataArgomento & ")/(ln(10)*(" & argomento & "))"
                 End If
             Case "EXP", "Exp", "exp"
                 If derivataArgomento = "1" Then
@@ -2295,25 +2301,25 @@ Exitf:
                 End If
             Case "asin", "Asen", "ASIN"
                 If derivataArgomento = "1" Then
-                    ValutaDerivataFunzione = "1/Sqrt(1-" & argomento & "^2)"
+                    ValutaDerivataFunzione = "1/Sqrt(1-(" & argomento & ")^2)"
                 Else
                     ValutaDerivataFunzione = "(" & derivataArgomento & ")/Sqrt(1-(" & argomento & ")^2)"
                 End If
             Case "acos", "Acos", "ACOS"
                 If derivataArgomento = "1" Then
-                    ValutaDerivataFunzione = "-1/Sqrt(1-" & argomento & "^2)"
+                    ValutaDerivataFunzione = "-1/Sqrt(1-(" & argomento & ")^2)"
                 Else
                     ValutaDerivataFunzione = "-(" & derivataArgomento & ")/Sqrt(1-(" & argomento & ")^2)"
                 End If
             Case "atan", "Atan", "ATAN"
                 If derivataArgomento = "1" Then
-                    ValutaDerivataFunzione = "1/(1+" & argomento & "^2)"
+                    ValutaDerivataFunzione = "1/(1+(" & argomento & ")^2)"
                 Else
                     ValutaDerivataFunzione = "(" & derivataArgomento & ")/(1+(" & argomento & ")^2)"
                 End If
             Case "sinc", "SINC", "Sinc"
                 If derivataArgomento = "1" Then
-                    ValutaDerivataFunzione = "(cos(" & argomento & ")/" & argomento & "-sin(" & argomento & ")/" & argomento & "^2)"
+                    ValutaDerivataFunzione = "(cos(" & argomento & ")/(" & argomento & ")-sin(" & argomento & ")/(" & argomento & ")^2)"
                 Else
                     ValutaDerivataFunzione = "(" & derivataArgomento & ")*(cos(" & argomento & ")/(" & argomento & ")-sin(" & argomento & ")/(" & argomento & ")^2)"
                 End If

@@ -63,6 +63,10 @@ Public Class RegoleTest
         Assert.Equal({3D, 1D}, {n, d})
         ConvertiDaDecimale_aFrazione(1D / 6D, n, d)
         Assert.Equal({15D, 90D}, {n, d})
+        ConvertiDaDecimale_aFrazione(-7D / 6D, n, d)
+        Assert.Equal({-105D, 90D}, {n, d})
+        ConvertiDaDecimale_aFrazione(-1D / 6D, n, d)
+        Assert.Equal({-15D, 90D}, {n, d})
         Dim periodo = "", antiperiodo = ""
         n = 2D / 7D
         Assert.True(ValutaNumeroPeriodico(CStr(n), n, d, periodo, antiperiodo))
@@ -88,6 +92,11 @@ Public Class RegoleTest
         For Each x In {-2.0, -0.5, 0, 1, 3.25}
             Assert.Equal(6 * x - 2, CDbl(CalcolaOrdinata(derivata, x, 1)), 9)
         Next
+        Dim pendenza = Function(espressione As String, x As Double) CDbl(CalcolaOrdinata(CalcolaDerivataSimbolica(espressione, 1, "x"), x, 1))
+        Assert.Equal(1 + Math.Sin(0.7), pendenza("x-cos(x)", 0.7), 9)
+        Assert.Equal(1 - 2 * 0.7, pendenza("x-(x^2)", 0.7), 9)
+        Assert.Equal(-2 * Math.Cos(0.7) / Math.Sin(0.7) ^ 2, pendenza("2/sin(x)", 0.7), 9)
+        Assert.Equal(0.5, pendenza("ln(x+1)", 1), 9)
     End Sub
 
     <Fact>
