@@ -31,7 +31,8 @@ Public Class Dati_grafico
                 Case " "     'toglie gli spazi se ci sono
                     espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn) ' toglie gli spazi vuoti
                     sgn = sgn - 2
-                ' A separator with a non-digit before it is removed; a "." is stored as ",".
+                ' A separator with a non-digit before it is removed and sgn steps back, so the
+                ' character after it is read next; a "." that stays is stored as ",".
                 Case ".", ","
                     'visualizzazione del punto decimale nel testo
                     car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn - 1), 1)
@@ -39,9 +40,10 @@ Public Class Dati_grafico
                         If Not (Asc(car1) > 47 And Asc(car1) < 58) Then
                             espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn)
                             LenExp = Len(espressione)
+                            sgn = sgn - 1
                         End If
                     End If
-                    If Nome = "." Then
+                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn), 1) = "." Then
                         espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & "," & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn)
                     End If
                 Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"        'visualizzazione numeri
@@ -318,6 +320,10 @@ Public Class Dati_grafico
     End Sub
 
     Private Sub RisoluzioneX_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles RisoluzioneX.LostFocus
+        If Not IsNumeric(RisoluzioneX.Text) Then
+            MsgBox("Risoluzione non valida")
+            RisoluzioneX.Text = Form1.Xrisol
+        End If
         If Math.Abs(CDbl(RisoluzioneX.Text)) < 0.0000001 Then
             RisoluzioneX.Text = 0.000001
             MsgBox("Risoluzione troppo bassa. Impostarne un'altra")
@@ -325,6 +331,10 @@ Public Class Dati_grafico
     End Sub
 
     Private Sub RisoluzioneY_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles RisoluzioneY.LostFocus
+        If Not IsNumeric(RisoluzioneY.Text) Then
+            MsgBox("Risoluzione non valida")
+            RisoluzioneY.Text = Form1.Yrisol
+        End If
         If Math.Abs(CDbl(RisoluzioneY.Text)) < 0.0000001 Then
             RisoluzioneY.Text = 0.000001
             MsgBox("Risoluzione troppo bassa. Impostarne un'altra")

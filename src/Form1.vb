@@ -62,10 +62,10 @@ Public Class Form1
         If ZoomRequest = True Then
 
             'Punti del box di zoom parametrizzato
-            FinestraDatiGrafico.Xmax.Text = ZoomX1Y1(0) * (XlimMax - XlimMin) / (larghezza) + XlimMin
-            FinestraDatiGrafico.Ymin.Text = ZoomX1Y1(1) * (YlimMin - YlimMax) / (altezza) + YlimMax
-            FinestraDatiGrafico.Xmin.Text = ZoomXY(0) * (XlimMax - XlimMin) / (larghezza) + XlimMin
-            FinestraDatiGrafico.Ymax.Text = ZoomXY(1) * (YlimMin - YlimMax) / (altezza) + YlimMax
+            FinestraDatiGrafico.Xmax.Text = Math.Max(ZoomX1Y1(0), ZoomXY(0)) * (XlimMax - XlimMin) / (larghezza) + XlimMin
+            FinestraDatiGrafico.Ymin.Text = Math.Max(ZoomX1Y1(1), ZoomXY(1)) * (YlimMin - YlimMax) / (altezza) + YlimMax
+            FinestraDatiGrafico.Xmin.Text = Math.Min(ZoomXY(0), ZoomX1Y1(0)) * (XlimMax - XlimMin) / (larghezza) + XlimMin
+            FinestraDatiGrafico.Ymax.Text = Math.Min(ZoomXY(1), ZoomX1Y1(1)) * (YlimMin - YlimMax) / (altezza) + YlimMax
             FinestraDatiGrafico.RisoluzioneX.Text = (FinestraDatiGrafico.Xmax.Text - FinestraDatiGrafico.Xmin.Text) / larghezza
             FinestraDatiGrafico.RisoluzioneY.Text = (FinestraDatiGrafico.Ymax.Text - FinestraDatiGrafico.Ymin.Text) / altezza
             Xrisol = CDbl(FinestraDatiGrafico.RisoluzioneX.Text)

@@ -35,9 +35,10 @@ Public Class FormInserisci
             Beep()
             ' EspressioneOk is evaluated a second time just to get the message text.
             MsgBox(EspressioneOk(TextBox1.Text, "x"), MsgBoxStyle.Exclamation)
+            Exit Sub
         End If
-        ' These lines run whether or not the check passed, so the main window is put back in
-        ' y=f(x) mode even while this dialog stays open showing the error.
+        ' These lines run only when the check passed: the main window is put back in y=f(x) mode,
+        ' while an invalid expression leaves it as it was and the dialog open.
         Form1.ParamFunzione = False
         Form1.DisegnaDerivata.Enabled = True
         Form1.Massimi.Enabled = True
@@ -94,7 +95,8 @@ Public Class FormInserisci
             esp1 = EspressioneOk(Yt.Text, "b")
             If esp = "OK" And esp1 = "OK" Then
 
-                ' PamInsFunction stores the result in Form1 and closes the dialog.
+                ' PamInsFunction checks the range of b, then stores the result in Form1 and closes the
+                ' dialog.
                 PamInsFunction()
 
 
@@ -109,7 +111,7 @@ Public Class FormInserisci
                     If Microsoft.VisualBasic.Left(esp, 1) = "4" And _
                     Microsoft.VisualBasic.Left(esp1, 1) = "4" And _
                     Not Form1.EspresXt = "" And Not Form1.EspresYt = "" Then
-                        MsgBox(esp & " " & esp1, MsgBoxStyle.Exclamation)
+                        MsgBox(esp, MsgBoxStyle.Exclamation)
                     ElseIf Not Microsoft.VisualBasic.Left(esp, 1) = "4" And _
                     Not Microsoft.VisualBasic.Left(esp1, 1) = "4" Then
                         MsgBox(esp, MsgBoxStyle.Exclamation)
@@ -151,11 +153,14 @@ Public Class FormInserisci
     Private Sub PamInsFunction()
         'Le condizioni per l'ingresso non sono relative alla stringa optype,
         'perche' puo' essere tutto corretto, e quindi ho optype="", senza che tmin e tmax siano definiti
+        If Not IsNumeric(tmin.Text) Or Not IsNumeric(tmax.Text) Then
+            MsgBox("Estremi di variazione di b non validi", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Form1.EspresXt = Xt.Text
         Form1.EspresYt = Yt.Text
         ' CDbl follows the current culture, which is why the designer defaults use a decimal
-        ' comma. Text that does not parse throws InvalidCastException, and nothing here catches
-        ' it.
+        ' comma. Text that does not parse was stopped above, before Form1 was changed.
         Form1.tmin = CDbl(tmin.Text)
         Form1.tmax = CDbl(tmax.Text)
         Form1.ParamFunctionColor = FunzPamColor.BackColor
@@ -253,6 +258,7 @@ Public Class FormInserisci
                     Else
                         Beep()
                         MsgBox(EspressioneOk(TextBox1.Text, "x"), MsgBoxStyle.Exclamation)
+                        Return
                     End If
                     Form1.ParamFunzione = False
                     Form1.DisegnaDerivata.Enabled = True
@@ -292,7 +298,7 @@ Public Class FormInserisci
                                 If Microsoft.VisualBasic.Left(esp, 1) = "4" And _
                                 Microsoft.VisualBasic.Left(esp1, 1) = "4" And _
                                 Not Form1.EspresXt = "" And Not Form1.EspresYt = "" Then
-                                    MsgBox(esp & " " & esp1, MsgBoxStyle.Exclamation)
+                                    MsgBox(esp, MsgBoxStyle.Exclamation)
                                 ElseIf Not Microsoft.VisualBasic.Left(esp, 1) = "4" And _
                                 Not Microsoft.VisualBasic.Left(esp1, 1) = "4" Then
                                     MsgBox(esp, MsgBoxStyle.Exclamation)

@@ -30,7 +30,7 @@ Public Class FormStudio
         Dim yy As Double = (-e.Y * Math.Abs(Form1.Yrisol)) + Form1.YlimMax
 
         coord = "(x | y) =  (" & Format(xx, Form1.risoluzione(Form1.Xrisol)) & _
-                                " | " & Format(yy, Form1.risoluzione(Form1.Xrisol)) & ")"
+                                " | " & Format(yy, Form1.risoluzione(Form1.Yrisol)) & ")"
     
         drawBrush.Color = colore
         ' Blanks the previous coordinate text with the graph background; otherwise the new text
@@ -48,15 +48,15 @@ Public Class FormStudio
             Form1.RectPen.Color = Color.White
             Form1.ZoomRect.Height = CInt(Math.Abs((Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))))
             Form1.ZoomRect.Width = CInt(Math.Abs((Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))))
-            Form1.ZoomRect.X = CInt(Form1.ZoomXY(0))
-            Form1.ZoomRect.Y = CInt(Form1.ZoomXY(1))
+            Form1.ZoomRect.X = CInt(Math.Min(Form1.ZoomXY(0), Form1.ZoomX1Y1(0)))
+            Form1.ZoomRect.Y = CInt(Math.Min(Form1.ZoomXY(1), Form1.ZoomX1Y1(1)))
             ZoomWindow.DrawRectangle(Form1.RectPen, Form1.ZoomRect)
             Form1.ZoomX1Y1(0) = CShort(e.X)
             Form1.ZoomX1Y1(1) = CShort(e.Y)
             Form1.ZoomRect.Height = CInt(Math.Abs((Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))))
             Form1.ZoomRect.Width = CInt(Math.Abs((Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))))
-            Form1.ZoomRect.X = CInt(Form1.ZoomXY(0))
-            Form1.ZoomRect.Y = CInt(Form1.ZoomXY(1))
+            Form1.ZoomRect.X = CInt(Math.Min(Form1.ZoomXY(0), Form1.ZoomX1Y1(0)))
+            Form1.ZoomRect.Y = CInt(Math.Min(Form1.ZoomXY(1), Form1.ZoomX1Y1(1)))
             Form1.RectPen.Color = Color.Black
             ' The refresh wipes everything drawn through CreateGraphics, so the black rectangle
             ' has to be drawn after it, not before.
@@ -73,7 +73,9 @@ Public Class FormStudio
         Form1.ZoomXY(0) = CShort(e.X)
         Form1.ZoomXY(1) = CShort(e.Y)
 
-        ' A new Graphics is created on each press, tied to the picture's current state.
+        ' A new Graphics is created on each press, tied to the picture's current state; the one of
+        ' the previous press is released first.
+        If Not ZoomWindow Is Nothing Then ZoomWindow.Dispose()
         ZoomWindow = Me.PictureGrafico.CreateGraphics()
 
     End Sub
@@ -144,8 +146,8 @@ Public Class FormStudio
         Dim val As Integer
 
         ' At either end of the bar nothing is shifted, and the thumb is put back to the value
-        ' saved on hover.
-        If HScrollBarFunz.Value > HScrollBarFunz.Minimum And HScrollBarFunz.Value < HScrollBarFunz.Maximum Then
+        ' saved on hover. The right end is Maximum - LargeChange + 1, the highest Value the bar takes.
+        If HScrollBarFunz.Value > HScrollBarFunz.Minimum And HScrollBarFunz.Value < HScrollBarFunz.Maximum - HScrollBarFunz.LargeChange + 1 Then
 
             Select Case e.Type
                 Case ScrollEventType.SmallIncrement
@@ -211,7 +213,7 @@ Public Class FormStudio
     Private Sub VScrollBarFunz_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBarFunz.Scroll
         Dim val As Integer
 
-        If VScrollBarFunz.Value > VScrollBarFunz.Minimum And VScrollBarFunz.Value < VScrollBarFunz.Maximum Then
+        If VScrollBarFunz.Value > VScrollBarFunz.Minimum And VScrollBarFunz.Value < VScrollBarFunz.Maximum - VScrollBarFunz.LargeChange + 1 Then
             Select Case e.Type
                 Case ScrollEventType.SmallIncrement
                     val = Me.VScrollBarFunz.SmallChange
@@ -301,6 +303,7 @@ Public Class FormStudio
 
                 For i = fi.Length - inc To fi.Length - 1
                     FV(k)(i) = CalcolaOrdinata(expr(k), xi, 1)
+                    If Double.IsNaN(FV(k)(i)) Then FV(k)(i) = 0 'dove la funzione non è reale resta 0, come in RicalcolaGrafico
                     xi += Form1.Xrisol
                 Next i
             Next k
@@ -320,6 +323,7 @@ Public Class FormStudio
                 ' Fills indices -inc down to 0, stepping x backwards by one Xrisol each time.
                 For i = -inc To 0 Step -1
                     FV(k)(i) = CalcolaOrdinata(expr(k), xi, 1)
+                    If Double.IsNaN(FV(k)(i)) Then FV(k)(i) = 0 'dove la funzione non è reale resta 0, come in RicalcolaGrafico
                     xi -= Form1.Xrisol
                 Next i
             Next k

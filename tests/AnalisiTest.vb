@@ -90,6 +90,23 @@ Public Class AnalisiTest
         Assert.True(Passa(colore, 1, 0) And Passa(colore, 0, 1) And Passa(colore, -1, 0))
         Assert.False(Passa(colore, 1.5, 0))
 
+        QuandoAperta(Of FormInserisci)(Sub(d)
+                                           d.TextBox1.Text = "y"
+                                           Assert.Single(Messaggi(Sub() d.OKIns.PerformClick()))
+                                           Assert.True(Form1.ParamFunzione And f.XtBox.Visible)
+                                           Assert.Single(Messaggi(Sub() Evento(d.TabControl1, "OnKeyUp", New KeyEventArgs(Keys.Enter))))
+                                           Assert.True(Form1.ParamFunzione And f.XtBox.Visible)
+                                           d.TabControl1.SelectedTab = d.TabPage2
+                                           d.Xt.Text = "2*cos(b)"
+                                           d.tmin.Text = ""
+                                           Assert.Equal({"Estremi di variazione di b non validi"}, Messaggi(Sub() d.OKPamIns.PerformClick()))
+                                           Assert.True(d.Visible)
+                                           d.TabControl1.SelectedTab = d.TabPage1
+                                           d.NoIns.PerformClick()
+                                       End Sub)
+        Messaggi(Sub() f.Aggiungi.PerformClick())
+        Assert.Equal("cos(x)", Form1.EspresXt)
+
         f.XtBox.Text = "1,5*cos(b)"
         Evento(f.XtBox, "OnLostFocus", EventArgs.Empty)
         Premi(f.DisegnaGrafico)

@@ -54,6 +54,11 @@ Public Class ZoomTest
         Assert.False(Form1.ZoomRequest)
         Assert.Equal(Form1.risoluzione(Form1.Xrisol), Form1.risoluzione(Form1.Yrisol))
         Assert.Equal(1, CDbl(Form1.Funzioni(0)(0)), 1)
+        Mouse(area, "OnMouseDown", Px(0.5), Py(-0.5))
+        Mouse(area, "OnMouseMove", Px(-0.5), Py(0.5))
+        Mouse(area, "OnMouseUp", Px(-0.5), Py(0.5))
+        Premi(f.ZoomFinestra)
+        Assert.Equal({-0.5, 0.5, -0.5, 0.5}, {Form1.XlimMin, Form1.XlimMax, Form1.YlimMin, Form1.YlimMax}.Select(Function(v) Math.Round(v, 2)))
     End Sub
 
     <Fact>
@@ -95,6 +100,9 @@ Public Class ZoomTest
         Assert.Equal(-2 - 9 * Form1.Xrisol, CDbl(Form1.Funzioni(0)(0)), 9)
         Scorri(g.VScrollBarFunz, ScrollEventType.SmallIncrement)
         Assert.Equal(2 - Form1.Yrisol, Form1.YlimMax, 9)
+        Aggiungi("sqrt(x)")
+        Scorri(g.HScrollBarFunz, ScrollEventType.LargeDecrement)
+        Assert.Equal(0, PixelIn(Form1.FunctionColor(1), 0, 0, Px(0) - 2, 1))
         g.OffScroll.PerformClick()
         Assert.False(g.HScrollBarFunz.Visible Or g.VScrollBarFunz.Visible)
 
