@@ -320,7 +320,7 @@ Public Class Form1
             Else
                 scriviFont.Color = FinestraDatiGrafico.ColoreSfondoGrafico.BackColor
                 For cont = 1 To 5
-                    formGraphics.DrawString(Chr(149), carattere, scriviFont, CSng((i * l / 5) - 4), CSng((cont * altezza / 5) - 7)) '149 è il codice Ascii del carattere "•"
+                    formGraphics.DrawString(Chr(149), carattere, scriviFont, CSng((i * l / 5) - 4), CSng((cont * (a) / 5) - 7)) '149 è il codice Ascii del carattere "•"
                 Next
                 scriviFont.Color = FinestraDatiGrafico.ColoreX.BackColor
             End If
@@ -337,6 +337,7 @@ Public Class Form1
         x = xmin + valore1
         x1 = xmin
         YSchermoLim = -(ymax + 2147483648.0 * (ymin - ymax) / (a))
+        cont = 0
         Do
             If cont < CInt((xmax - xmin) / (valore1)) - 1 Then 'valore1 è il passo del grafico
                 '*** Calcola le coordinate Y di ogni punto del grafico
@@ -368,7 +369,7 @@ Public Class Form1
                 metodoPen.Color = Color.Red
             End If
             '*** DISEGNA IL GRAFICO 
-            If Not (cont1 = -1) And Not (cont2 = -1) And Not (cont1 = a + 1) And Not (cont2 = a + 1) And Not (cont1 = YassiStud) And Not (cont2 = YassiStud) Then
+            If Not (cont1 = -1) And Not (cont2 = -1) And Not (cont1 = a + 1) And Not (cont2 = a + 1) And Not (cont1 = YassiStud) And Not (cont2 = YassiStud) And Not Double.IsNaN(y) And Not Double.IsNaN(y1) Then
                 formGraphics.DrawLine(metodoPen, util, cont1, util1, cont2)              'traccia una retta fra il punto precedente e quello attuale
             End If
 
@@ -469,7 +470,7 @@ Public Class Form1
             x = CalcolaOrdinata(sx, t + Xrisol, 1)
             x1 = CalcolaOrdinata(sx, t, 1)
             'Controlla se non ci sono errori nel calcolo della funzione
-            If Double.IsNaN(x) Or Double.IsNaN(x1) Then
+            If Double.IsNaN(x) Or Double.IsNaN(x1) Or Double.IsNaN(y) Or Double.IsNaN(y1) Then
 
             Else
                 '*** DISEGNA LA FUNZIONE 
@@ -551,6 +552,9 @@ Public Class Form1
         formGraphics.DrawLine(disCoordAssi, X, 0, X, altezza)
         disCoordAssi.Color = FinestraDatiGrafico.ColoreX.BackColor
         formGraphics.DrawLine(disCoordAssi, 0, Y, larghezza, Y)
+        carattere.Dispose()
+        scriviFont.Dispose()
+        disCoordAssi.Dispose()
     End Sub
 
     Private Sub ZoomIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoonIn.Click
@@ -781,7 +785,7 @@ Public Class Form1
         If My.Computer.Network.IsAvailable Then
             Dim webpage As New WebBrowser
             AddHandler webpage.DocumentCompleted, AddressOf DownOK
-            webpage.Navigate("http://www.software.example/ver.htm")
+            webpage.Navigate("https://www.software.example/ver.htm")
         End If
     End Sub
 
@@ -794,7 +798,7 @@ Public Class Form1
         If versione <> ver And versione <> "" Then
             msg = MsgBox(msg1, MsgBoxStyle.YesNo)
             If msg = vbYes Then
-                browser.Navigate("http://www.software.example/Grafici2d.msi", True)
+                browser.Navigate("https://www.software.example/Grafici2d.msi", True)
                 Dispose()
                 Close()
             Else
@@ -809,7 +813,7 @@ Public Class Form1
                         versione = Strings.Right(versione, versione.Length - 8)
                         browser.Navigate(versione, True)
                     Else
-                        browser.Navigate("http://www.software.example/products.htm", True)
+                        browser.Navigate("https://www.software.example/products.htm", True)
                     End If
                     Dispose()
                     Close()
@@ -1021,6 +1025,7 @@ Public Class Form1
                     Stream = ApriGrafico.OpenFile()
                     FinestraGrafico.PictureGrafico.Image = Image.FromStream(Stream)
                 Catch ex As Exception
+                    If Not Stream Is Nothing Then Stream.Close()
                     MsgBox("Il file che si è tentato di aprire non è un immagine", MsgBoxStyle.Exclamation)
                 End Try
             End If
@@ -1136,10 +1141,20 @@ Public Class Form1
     End Sub
 
     Private Sub TminBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TminBox.LostFocus
-        tmin = TminBox.Text
+        If IsNumeric(TminBox.Text) Then
+            tmin = TminBox.Text
+        Else
+            MsgBox("Estremi di variazione di b non validi", MsgBoxStyle.Exclamation)
+            TminBox.Text = tmin
+        End If
     End Sub
     Private Sub TmaxBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TmaxBox.LostFocus
-        tmax = TmaxBox.Text
+        If IsNumeric(TmaxBox.Text) Then
+            tmax = TmaxBox.Text
+        Else
+            MsgBox("Estremi di variazione di b non validi", MsgBoxStyle.Exclamation)
+            TmaxBox.Text = tmax
+        End If
     End Sub
 
     Private Sub VaiAFunzioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VaiAFunzioni.Click
@@ -1201,11 +1216,17 @@ Public Class Form1
                         FinestraGrafico.PictureGrafico.Image.Save(mystream, System.Drawing.Imaging.ImageFormat.Gif)
                     Case 4
                         Clipboard.SetDataObject(FinestraGrafico.PictureGrafico.Image)
+                        'il documento rich text contiene il grafico come immagine PNG in esadecimale
+                        Dim immagine As New System.IO.MemoryStream
+                        FinestraGrafico.PictureGrafico.Image.Save(immagine, System.Drawing.Imaging.ImageFormat.Png)
+                        Dim documento As Byte() = System.Text.Encoding.ASCII.GetBytes("{\rtf1{\pict\pngblip\picw" & FinestraGrafico.PictureGrafico.Image.Width & "\pich" & FinestraGrafico.PictureGrafico.Image.Height & " " & BitConverter.ToString(immagine.ToArray()).Replace("-", "") & "}}")
+                        mystream.Write(documento, 0, documento.Length)
                 End Select
                 mystream.Close()
             End If
         End If
 fineSalva:
+        If Not mystream Is Nothing Then mystream.Close()
         If Err.Description <> "" Then MsgBox("Errore. " + Err.Description)
     End Sub
 

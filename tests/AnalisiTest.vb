@@ -106,11 +106,21 @@ Public Class AnalisiTest
                                        End Sub)
         Messaggi(Sub() f.Aggiungi.PerformClick())
         Assert.Equal("cos(x)", Form1.EspresXt)
+        f.TminBox.Text = "abc"
+        Assert.Equal({"Estremi di variazione di b non validi"}, Messaggi(Sub() Evento(f.TminBox, "OnLostFocus", EventArgs.Empty)))
+        Assert.Equal({-3.2, "-3,2"}, {Form1.tmin, f.TminBox.Text})
 
         f.XtBox.Text = "1,5*cos(b)"
         Evento(f.XtBox, "OnLostFocus", EventArgs.Empty)
         Premi(f.DisegnaGrafico)
         Assert.True(Passa(colore, 1.5, 0))
+        f.XtBox.Text = "b"
+        f.YtBox.Text = "sqrt(b)"
+        Evento(f.XtBox, "OnLostFocus", EventArgs.Empty)
+        Evento(f.YtBox, "OnLostFocus", EventArgs.Empty)
+        Premi(f.DisegnaGrafico)
+        Assert.True(Passa(colore, 1, 1))
+        Assert.Equal(0, PixelIn(colore, 0, 0, Px(0) - 2, 1))
 
         f.VaiAFunzioni.PerformClick()
         Assert.False(Form1.ParamFunzione)

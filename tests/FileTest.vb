@@ -35,6 +35,16 @@ Public Class FileTest
             End Using
         Next
         IO.File.Delete(file) ' la sua cartella, in cui il dialogo si riapre, resta vuota
+        Dim rtf = Temporaneo("prova_grafico.rtf")
+        RispondiFile(f.SalvaGrafico, rtf, 4)
+        Assert.Empty(Messaggi(Sub() f.SalvaConNome.PerformClick()))
+        Dim documento = IO.File.ReadAllText(rtf)
+        Assert.StartsWith("{\rtf1{\pict\pngblip", documento)
+        Dim esadecimale = documento.Substring(documento.IndexOf(" ") + 1).TrimEnd("}"c)
+        Using letta = Image.FromStream(New IO.MemoryStream(Enumerable.Range(0, esadecimale.Length \ 2).Select(Function(i) Convert.ToByte(esadecimale.Substring(2 * i, 2), 16)).ToArray()))
+            Assert.Equal(Form1.flag.Size, letta.Size)
+        End Using
+        IO.File.Delete(rtf)
         For Each comando In {f.SalvaConNome, f.SalvaExpr}
             QuandoAperto(f.SalvaGrafico, Sub(d) Interno(Of Button)(d, "cancelButton").PerformClick())
             Assert.Empty(Messaggi(Sub() comando.PerformClick()))

@@ -114,5 +114,7 @@ Public Class RegoleTest
         Assert.True(rosso(225, 100))
         Assert.True(rosso(75, 100))
         Assert.False(rosso(150, 60))
+        Form1.DisegnaGraficiStudio("sqrt(x)", 200, 300, 2, -2, 2, -2)
+        Assert.Equal(0, Enumerable.Range(0, 145).Count(Function(x) Form1.flag.GetPixel(x, 0).ToArgb() = Color.Red.ToArgb()))
     End Sub
 End Class
