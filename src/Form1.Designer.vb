@@ -40,7 +40,7 @@ Partial Class Form1
     Friend WithEvents Ingrandisci As System.Windows.Forms.ToolBarButton
     Friend WithEvents Allarga As System.Windows.Forms.ToolBarButton
     Friend WithEvents IconePulsanti As System.Windows.Forms.ImageList
-    Friend WithEvents ZoonIn As System.Windows.Forms.MenuItem
+    Friend WithEvents ZoomIn As System.Windows.Forms.MenuItem
     Friend WithEvents ZoomOut As System.Windows.Forms.MenuItem
     Friend WithEvents DescrizioneFunzioni As System.Windows.Forms.ToolTip
     Friend WithEvents DisegnaGrafico As System.Windows.Forms.ToolBarButton
@@ -94,7 +94,7 @@ Partial Class Form1
         Me.DisegnaDerivata = New System.Windows.Forms.MenuItem
         Me.Massimi = New System.Windows.Forms.MenuItem
         Me.Intersezioni = New System.Windows.Forms.MenuItem
-        Me.ZoonIn = New System.Windows.Forms.MenuItem
+        Me.ZoomIn = New System.Windows.Forms.MenuItem
         Me.ZoomOut = New System.Windows.Forms.MenuItem
         Me.CalcVal = New System.Windows.Forms.MenuItem
         Me.VaiAParam = New System.Windows.Forms.MenuItem
@@ -199,7 +199,7 @@ Partial Class Form1
         'Analisi
         '
         Me.Analisi.Index = 1
-        Me.Analisi.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.DisegnaDerivata, Me.Massimi, Me.Intersezioni, Me.ZoonIn, Me.ZoomOut, Me.CalcVal, Me.VaiAParam, Me.VaiAFunzioni})
+        Me.Analisi.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.DisegnaDerivata, Me.Massimi, Me.Intersezioni, Me.ZoomIn, Me.ZoomOut, Me.CalcVal, Me.VaiAParam, Me.VaiAFunzioni})
         resources.ApplyResources(Me.Analisi, "Analisi")
         '
         'DisegnaDerivata
@@ -217,10 +217,10 @@ Partial Class Form1
         Me.Intersezioni.Index = 2
         resources.ApplyResources(Me.Intersezioni, "Intersezioni")
         '
-        'ZoonIn
+        'ZoomIn
         '
-        Me.ZoonIn.Index = 3
-        resources.ApplyResources(Me.ZoonIn, "ZoonIn")
+        Me.ZoomIn.Index = 3
+        resources.ApplyResources(Me.ZoomIn, "ZoomIn")
         '
         'ZoomOut
         '

@@ -557,7 +557,7 @@ Public Class Form1
         disCoordAssi.Dispose()
     End Sub
 
-    Private Sub ZoomIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoonIn.Click
+    Private Sub ZoomIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomIn.Click
         FinestraDatiGrafico.Xmin.Text = CDbl(FinestraDatiGrafico.Xmin.Text) / 2
         FinestraDatiGrafico.Xmax.Text = CDbl(FinestraDatiGrafico.Xmax.Text) / 2
         FinestraDatiGrafico.Ymin.Text = CDbl(FinestraDatiGrafico.Ymin.Text) / 2
@@ -748,7 +748,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         AggiornaLingua(My.Computer.Info.InstalledUICulture.EnglishName)
-        CaricaEtichetteFom1()
+        CaricaEtichetteForm1()
         CaricaEtichetteDATIGRAFICO(FinestraDatiGrafico)
         CaricaEtichetteFormStudio(FinestraGrafico)
         FinestraGrafico.MdiParent = Me ' rende il form finestra figlio di questo form (dopo le etichette: sotto Mono il figlio ingrandito mostra il menu come è ora)
@@ -1077,7 +1077,7 @@ Public Class Form1
     Private Sub Esci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Esci.Click
         Me.Close()
     End Sub
-    Private Sub GraficiWndow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FinestraStudio.Click
+    Private Sub FinestraStudio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FinestraStudio.Click
         If FinestraGrafico.Text = "" Or FinestraGrafico.IsDisposed Then 'sotto Mono una finestra chiusa conserva il titolo
             FinestraGrafico = New FormStudio()
             FinestraGrafico.MdiParent = Me

@@ -401,7 +401,7 @@ Module Module2
     ''' Writes the current texts onto the default Form1 instance. Run it after AggiornaLingua, and
     ''' again after any later change of language, since nothing here refreshes by itself.
     ''' </summary>
-    Public Sub CaricaEtichetteFom1()
+    Public Sub CaricaEtichetteForm1()
         Form1.Nuovo.Text = Ng
         Form1.Apri.Text = Afg
         Form1.MenuItem2.Text = SaGrafici
@@ -415,7 +415,7 @@ Module Module2
         Form1.DisegnaDerivata.Text = Dd
         Form1.Massimi.Text = Mm
         Form1.Intersezioni.Text = Ica
-        Form1.ZoonIn.Text = Zoi
+        Form1.ZoomIn.Text = Zoi
         Form1.ZoomOut.Text = Zoo
         Form1.CalcVal.Text = Cfp
         Form1.VaiAFunzioni.Text = Fe

@@ -110,7 +110,7 @@ Public Class FinestreTest
             For Each caso In {({"es-ES", "Estudio gráfico", "Agrega", "Introduce una función", "Limités del gráfico", "Activar barras para correr el grafico"}),
                               ({"en-US", "Graphical Analysis", "Add", "Insert function", "Limits of the graph", "Graph scroll bar ON"})}
                 AggiornaLingua(New Globalization.CultureInfo(caso(0)).EnglishName)
-                CaricaEtichetteFom1()
+                CaricaEtichetteForm1()
                 CaricaEtichetteDATIGRAFICO(Form1.FinestraDatiGrafico)
                 CaricaEtichetteFormStudio(Form1.FinestraGrafico)
                 Assert.Equal({caso(1), caso(2)}, {f.Analisi.Text, f.Aggiungi.Text})
@@ -126,7 +126,7 @@ Public Class FinestreTest
             Next
         Finally
             AggiornaLingua(My.Computer.Info.InstalledUICulture.EnglishName)
-            CaricaEtichetteFom1()
+            CaricaEtichetteForm1()
             CaricaEtichetteDATIGRAFICO(Form1.FinestraDatiGrafico)
             CaricaEtichetteFormStudio(Form1.FinestraGrafico)
             f.Text = titolo

@@ -13,7 +13,7 @@ Public Class ZoomTest
     Sub ZoomInEZoomOutDalMenuDimezzanoERaddoppianoERicalcolano()
         Dim f = Pulita()
         Aggiungi("x^2")
-        Assert.True(Visto(Sub() f.ZoonIn.PerformClick()) > 0)
+        Assert.True(Visto(Sub() f.ZoomIn.PerformClick()) > 0)
         Limiti(-1, 1, -1, 1)
         Assert.Equal(1, Ordinata(0, -1), 3)
         Assert.Equal(1, CDbl(Form1.Funzioni(0)(0)), 3)
