@@ -23,7 +23,7 @@ Public Class Form1
     Public Shared FunctionValue() As Double            'Variabile che conterrà i valori delle funzioni calcolate
     Public Shared FunctionColor() As Color                   'array colori delle funzioni inserite in elenco
     Public Shared Funzioni()                           'array a due dimensioni che conterrà i valori delle funzioni in elenco
-    Public Shared FunzioniTemp()                       'array temporaneo che contiene le funzioni inserite da FORM2 prima di effettuare la copia su Funzioni()
+    Public Shared FunzioniTemp()                       'array temporaneo che contiene le funzioni inserite da FormInserisci prima di effettuare la copia su Funzioni()
     Public Shared MaxMinValue()                        'Conterrà le ordinate dei punti di max/min della funzione
     Public Shared MaxMin()                             'array contenente MaxMinValue
     Public Shared IntersectXaxisValue() As Double      'Variabile che conterrà le intersezioni delle funzioni con l'asse x
@@ -47,7 +47,7 @@ Public Class Form1
     Public Shared ModBool As Boolean = False             'Variabile per la modifica delle funzione
     Public Shared FinestraGrafico As New FormStudio       'Finestra che conterrà il grafico
     Public Shared FinestraDatiGrafico As New Dati_grafico 'Finestra che accetterà i dati relativi dell'intervallo del grafico
-    Public Shared flag As Bitmap
+    Public Shared ImmagineGrafico As Bitmap
     Public Shared ParamFunzione As Boolean = False
 
     Public Sub New()
@@ -98,18 +98,18 @@ Public Class Form1
             End Try
             'ridisegna il grafico con zoom
             RicalcolaGrafico(Espressioni)
-            formGraphics = Graphics.FromImage(CType(flag, Bitmap))
+            formGraphics = Graphics.FromImage(CType(ImmagineGrafico, Bitmap))
             FinestraGrafico.PictureGrafico.Refresh()
             If FunzioniInserite.Items.Count > 0 Then
                 DisegnaGrafici()
                 If DerivataCalcolata = True Then
                     CalcolaDerivate()
                     DisegnaDerivate(formGraphics)
-                    FinestraGrafico.PictureGrafico.Image = flag
+                    FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
                 End If
             Else
                 DisegnaAssi(Xassi, Yassi)
-                FinestraGrafico.PictureGrafico.Image = flag
+                FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
             End If
         Else
         End If
@@ -118,15 +118,15 @@ Public Class Form1
 
     Private Sub DisegnaDerivata_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisegnaDerivata.Click
         Dim cancella As New Pen(Color.Black)
-        If flag Is Nothing Then
+        If ImmagineGrafico Is Nothing Then
             MsgBox("Nessuna funzione disegnata")
         Else
-            formGraphics = Graphics.FromImage(flag)
+            formGraphics = Graphics.FromImage(ImmagineGrafico)
             DerivataCalcolata = True                               'variabile impostata su true e quindi pronta per il disegno
             FinestraGrafico.PictureGrafico.Refresh()                 'cancella il grafico
             CalcolaDerivate()
             DisegnaDerivate(formGraphics)
-            FinestraGrafico.PictureGrafico.Image = flag
+            FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
             cancella.Dispose()
             DerivataCalcolata = False
         End If
@@ -134,17 +134,17 @@ Public Class Form1
 
     Private Sub CalcolaDerivate()
         Dim i As Short
-        Dim contaMaxMin, contaFun, ymin, ymax As Short
+        Dim contaMaxMin, contaFun, numPunti, ultimaFunzione As Short
         If FunzioniInserite.Items.Count <> 0 Then
-            ymin = (XlimMax - XlimMin) / Xrisol
-            ymax = FunzioniInserite.Items.Count - 1
-            For contaFun = 0 To ymax
-                ReDim DerivFunctionValue((ymin - 1))
+            numPunti = (XlimMax - XlimMin) / Xrisol
+            ultimaFunzione = FunzioniInserite.Items.Count - 1
+            For contaFun = 0 To ultimaFunzione
+                ReDim DerivFunctionValue((numPunti - 1))
                 contaMaxMin = 0
                 MaxMinValue = Nothing
                 DerivFunctionValue(i) = (Funzioni(contaFun)(i + 1) - Funzioni(contaFun)(i)) / (Xrisol)
                 Do
-                    If i < (ymin - 2) Then
+                    If i < (numPunti - 2) Then
                         i = i + 1
                     End If
                     DerivFunctionValue(i) = (Funzioni(contaFun)(i + 1) - Funzioni(contaFun)(i)) / Xrisol
@@ -160,7 +160,7 @@ Public Class Form1
                         End If
                     End If
 
-                Loop While i < ymin - 2
+                Loop While i < numPunti - 2
                 ReDim Preserve DerivFunzioni(Funzioni.Length - 1)
                 DerivFunzioni(contaFun) = DerivFunctionValue
                 ReDim Preserve MaxMin(FunzioniInserite.Items.Count - 1)
@@ -299,8 +299,8 @@ Public Class Form1
                 Primablocco.SetPixel(i, cont, Color.White)
             Next
         Next
-        flag = Primablocco
-        formGraphics = Graphics.FromImage(flag)
+        ImmagineGrafico = Primablocco
+        formGraphics = Graphics.FromImage(ImmagineGrafico)
 
 
         metodoPen.Color = FinestraDatiGrafico.ColoreY.BackColor
@@ -390,8 +390,8 @@ Public Class Form1
         Xassi = larghezza * XlimMin / (XlimMin - XlimMax)                'Punto di intersezione dell'asse y con l'asse x
         Yassi = altezza * YlimMax / (YlimMax - YlimMin)                  'Punto di intersezione dell'asse x con l'asse y
 
-        flag = New Bitmap(SfondoGrafico, larghezza, altezza)
-        formGraphics = Graphics.FromImage(flag)
+        ImmagineGrafico = New Bitmap(SfondoGrafico, larghezza, altezza)
+        formGraphics = Graphics.FromImage(ImmagineGrafico)
         FormStudio.colore = FinestraDatiGrafico.SfondoGrafico.BackColor
         FinestraGrafico.PictureGrafico.Refresh()
         DisegnaAssi(Xassi, Yassi)
@@ -444,7 +444,7 @@ Public Class Form1
         Else
             MsgBox("Nessuna funzione in elenco")
         End If
-        FinestraGrafico.PictureGrafico.Image = flag
+        FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
         metodoPen.Dispose()
     End Sub
 
@@ -455,8 +455,8 @@ Public Class Form1
         Xassi = larghezza * XlimMin / (XlimMin - XlimMax)                'Punto di intersezione dell'asse y con l'asse x
         Yassi = altezza * YlimMax / (YlimMax - YlimMin)                  'Punto di intersezione dell'asse x con l'asse y
 
-        flag = New Bitmap(SfondoGrafico, larghezza, altezza)
-        formGraphics = Graphics.FromImage(flag)
+        ImmagineGrafico = New Bitmap(SfondoGrafico, larghezza, altezza)
+        formGraphics = Graphics.FromImage(ImmagineGrafico)
         FormStudio.colore = FinestraDatiGrafico.SfondoGrafico.BackColor
         FinestraGrafico.PictureGrafico.Refresh()
         DisegnaAssi(Xassi, Yassi)
@@ -503,7 +503,7 @@ Public Class Form1
             t = t + Xrisol
         Loop While Not (t > tmax)       'continua il ciclo se non ho raggiunto la fine del grafico
         i = 0
-        FinestraGrafico.PictureGrafico.Image = flag
+        FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
         metodoPen.Dispose()
     End Sub
 
@@ -695,7 +695,7 @@ Public Class Form1
             Case 6 'Zoom Finestra
 
                 If ZoomRequest = True Then
-                    flag = New Bitmap(SfondoGrafico, larghezza, altezza)
+                    ImmagineGrafico = New Bitmap(SfondoGrafico, larghezza, altezza)
                     Aggiorna()
                     ZoomRequest = False
                 Else
@@ -853,30 +853,30 @@ Public Class Form1
 
     Private Sub Aggiungi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Aggiungi.Click
         Dim a As Short
-        Dim valore3 As Color
+        Dim colore As Color
         Dim i As Short
         Dim GraphColor As KnownColor = KnownColor.Red
-        Dim Form2 As New FormInserisci(NumeroFunzione)
+        Dim FormInserisci As New FormInserisci(NumeroFunzione)
         XlimMin = FinestraDatiGrafico.Xmin.Text
         XlimMax = FinestraDatiGrafico.Xmax.Text
         Xrisol = CDbl(FinestraDatiGrafico.RisoluzioneX.Text)
-        valore3 = Color.FromKnownColor(CType(GraphColor + 2 * NumeroFunzione, KnownColor))
-        CaricaEtichetteFormInserisci(Form2)
-        Form2.FunzColor.BackColor = valore3
-        Form2.FunzPamColor.BackColor = Color.Black
+        colore = Color.FromKnownColor(CType(GraphColor + 2 * NumeroFunzione, KnownColor))
+        CaricaEtichetteFormInserisci(FormInserisci)
+        FormInserisci.FunzColor.BackColor = colore
+        FormInserisci.FunzPamColor.BackColor = Color.Black
         Dim valore1 As String
         Dim valore2 As Double
         If (EspresXt <> "") Or (EspresYt <> "") Then 'inserimento funzione parametrica
-            Form2.Xt.Text = EspresXt
-            Form2.Yt.Text = EspresYt
-            Form2.Xt.Text = Sostituisci(Form2.Xt.Text, "x", "b")
-            Form2.Yt.Text = Sostituisci(Form2.Yt.Text, "x", "b")
+            FormInserisci.Xt.Text = EspresXt
+            FormInserisci.Yt.Text = EspresYt
+            FormInserisci.Xt.Text = Sostituisci(FormInserisci.Xt.Text, "x", "b")
+            FormInserisci.Yt.Text = Sostituisci(FormInserisci.Yt.Text, "x", "b")
         End If
 
-        Form2.ShowDialog()
-        valore1 = Form2.TextBox1.Text   'legge il valore della funzione inserita nella textbox1
+        FormInserisci.ShowDialog()
+        valore1 = FormInserisci.TextBox1.Text   'legge il valore della funzione inserita nella textbox1
         If valore1 <> "" Then                  'se la funzione non è vuota 
-            If (Form2.TextBox1.Text <> "") And Not FunzioniInserite.Items.Contains(valore1) Then       'Se valore1 non è nell'elenco della checklistbox
+            If (FormInserisci.TextBox1.Text <> "") And Not FunzioniInserite.Items.Contains(valore1) Then       'Se valore1 non è nell'elenco della checklistbox
                 FunzioniInserite.Items.Add(Trim(valore1), CheckState.Checked)
                 FunzioniInserite.Refresh() 'sotto Mono la nuova riga appare senza spunta finché l'elenco non viene ridisegnato
                 EspressioniChecked = FunzioniInserite
@@ -894,7 +894,7 @@ Public Class Form1
 
                 ReDim Preserve Funzioni(FunzioniInserite.Items.Count)      'aggiunge un elemento a funzioni
                 ReDim Preserve FunctionColor(FunzioniInserite.Items.Count)
-                FunctionColor(NumeroFunzione) = Form2.FunzColor.BackColor
+                FunctionColor(NumeroFunzione) = FormInserisci.FunzColor.BackColor
                 Funzioni(NumeroFunzione) = FunctionValue
                 NumeroFunzione = NumeroFunzione + 1
             End If
@@ -909,7 +909,7 @@ Public Class Form1
             DisegnaGraficiParam(EspresXt, EspresYt, tmin, tmax)
         Else
         End If
-        Form2.Dispose()
+        FormInserisci.Dispose()
     End Sub
     Private Sub Massimi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Massimi.Click
         Dim contafunzioni, cont As Short
@@ -919,10 +919,10 @@ Public Class Form1
         Dim dis1, dis2 As Long
 
         If NumeroFunzione > 0 Then
-            If flag Is Nothing Then
+            If ImmagineGrafico Is Nothing Then
                 DisegnaGrafici()
             End If
-            formGraphics = Graphics.FromImage(flag)
+            formGraphics = Graphics.FromImage(ImmagineGrafico)
             CalcolaDerivate()
             For contafunzioni = 0 To NumeroFunzione - 1
                 scriviFont.Color = FunctionColor(contafunzioni)
@@ -941,7 +941,7 @@ Public Class Form1
                 Else
                 End If
             Next
-            FinestraGrafico.PictureGrafico.Image = flag
+            FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
         End If
     End Sub
 
@@ -953,10 +953,10 @@ Public Class Form1
         Dim coordY As Integer
         Dim valore1 As Double
         If NumeroFunzione > 0 Then
-            If flag Is Nothing Then
+            If ImmagineGrafico Is Nothing Then
                 DisegnaGrafici()
             End If
-            formGraphics = Graphics.FromImage(flag)
+            formGraphics = Graphics.FromImage(ImmagineGrafico)
             RicalcolaGrafico(Espressioni)
             For contafunzioni = 0 To NumeroFunzione - 1
                 If FunzioniInserite.GetItemChecked(contafunzioni) = True Then
@@ -976,7 +976,7 @@ Public Class Form1
                     End If
                 End If
             Next
-            FinestraGrafico.PictureGrafico.Image = flag
+            FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
         End If
     End Sub
     Public Shared Function risoluzione(ByVal resol As Double) As String  ' ritorna il formato con cui visualizzare i valori in base alla risoluzione
@@ -1268,14 +1268,14 @@ fineSalva:
     Private Sub AggiungiFunzione(ByVal s As String)
         Dim a As Short
         Dim valore2 As Double
-        Dim valore3 As Color
+        Dim colore As Color
         Dim i As Short
         Dim GraphColor As KnownColor = KnownColor.Red
         Dim Form2 As New FormInserisci(NumeroFunzione)
         XlimMin = FinestraDatiGrafico.Xmin.Text
         XlimMax = FinestraDatiGrafico.Xmax.Text
         Xrisol = CDbl(FinestraDatiGrafico.RisoluzioneX.Text)
-        valore3 = Color.FromKnownColor(CType(GraphColor + 2 * NumeroFunzione, KnownColor))
+        colore = Color.FromKnownColor(CType(GraphColor + 2 * NumeroFunzione, KnownColor))
         If s <> "" Then
             If Not FunzioniInserite.Items.Contains(s) Then       'Se s non è nell'elenco della checklistbox
                 FunzioniInserite.Items.Add(Trim(s), CheckState.Checked)
@@ -1295,7 +1295,7 @@ fineSalva:
 
                 ReDim Preserve Funzioni(FunzioniInserite.Items.Count)      'aggiunge un elemento a funzioni
                 ReDim Preserve FunctionColor(FunzioniInserite.Items.Count)
-                FunctionColor(NumeroFunzione) = valore3
+                FunctionColor(NumeroFunzione) = colore
                 Funzioni(NumeroFunzione) = FunctionValue
                 NumeroFunzione = NumeroFunzione + 1
             End If

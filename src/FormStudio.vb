@@ -267,11 +267,11 @@ Public Class FormStudio
     End Sub
 
     Private Sub GrigliaONOFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GrigliaONOFF.Click
-        ' flag is Nothing until a graph has been drawn, so the grid toggle is ignored until then.
-        If Form1.flag Is Nothing Then Exit Sub
+        ' ImmagineGrafico is Nothing until a graph has been drawn, so the grid toggle is ignored until then.
+        If Form1.ImmagineGrafico Is Nothing Then Exit Sub
         Form1.GrigliaOn = Not Form1.GrigliaOn
         Form1.DisegnaAssi(Form1.Xassi, Form1.Yassi)
-        Form1.FinestraGrafico.PictureGrafico.Image = Form1.flag
+        Form1.FinestraGrafico.PictureGrafico.Image = Form1.ImmagineGrafico
         ' Keeps the settings checkbox in step with the toggled state.
         Form1.FinestraDatiGrafico.CheckBoxGriglia.Checked = Form1.GrigliaOn
     End Sub

@@ -38,13 +38,13 @@ Public Class FinestreTest
         Assert.Same(grafico, Form1.FinestraGrafico)
         Assert.True(grafico.Visible)
         grafico.Hide()
-        Form1.flag = Nothing
+        Form1.ImmagineGrafico = Nothing
         Assert.Empty(Messaggi(Sub() f.FinestraStudio.PerformClick()))
         Dim visibile = grafico.Visible
         grafico.Show()
         Assert.True(visibile)
         Assert.Same(grafico, f.ActiveMdiChild)
-        Assert.Same(Form1.flag, grafico.PictureGrafico.Image)
+        Assert.Same(Form1.ImmagineGrafico, grafico.PictureGrafico.Image)
         Assert.True(Passa(Form1.FunctionColor(0), 1, 1))
     End Sub
 
@@ -61,7 +61,7 @@ Public Class FinestreTest
         Assert.Empty(Messaggi(Sub() f.FinestraStudio.PerformClick()))
         Assert.True(Form1.FinestraGrafico.Visible And Not Form1.FinestraGrafico.IsDisposed)
         Assert.Same(f, Form1.FinestraGrafico.MdiParent)
-        Assert.Same(Form1.flag, Form1.FinestraGrafico.PictureGrafico.Image)
+        Assert.Same(Form1.ImmagineGrafico, Form1.FinestraGrafico.PictureGrafico.Image)
         Assert.True(Passa(Form1.FunctionColor(0), 1, 1))
     End Sub
 

@@ -31,7 +31,7 @@ Public Class FileTest
             Assert.Empty(Messaggi(Sub() f.SalvaConNome.PerformClick()))
             Using letta = Image.FromFile(file)
                 Assert.Equal({Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Gif}(tipo - 1).Guid, letta.RawFormat.Guid)
-                Assert.Equal(Form1.flag.Size, letta.Size)
+                Assert.Equal(Form1.ImmagineGrafico.Size, letta.Size)
             End Using
         Next
         IO.File.Delete(file) ' la sua cartella, in cui il dialogo si riapre, resta vuota
@@ -42,7 +42,7 @@ Public Class FileTest
         Assert.StartsWith("{\rtf1{\pict\pngblip", documento)
         Dim esadecimale = documento.Substring(documento.IndexOf(" ") + 1).TrimEnd("}"c)
         Using letta = Image.FromStream(New IO.MemoryStream(Enumerable.Range(0, esadecimale.Length \ 2).Select(Function(i) Convert.ToByte(esadecimale.Substring(2 * i, 2), 16)).ToArray()))
-            Assert.Equal(Form1.flag.Size, letta.Size)
+            Assert.Equal(Form1.ImmagineGrafico.Size, letta.Size)
         End Using
         IO.File.Delete(rtf)
         For Each comando In {f.SalvaConNome, f.SalvaExpr}

@@ -24,7 +24,7 @@ Public Class FunzioniTest
         Assert.Equal(-1, Ordinata(0, 0), 3)
         Assert.Equal(3, Ordinata(0, -2), 3)
         Assert.True(Pixel(colore) > 100)
-        Assert.Same(Form1.flag, Form1.FinestraGrafico.PictureGrafico.Image)
+        Assert.Same(Form1.ImmagineGrafico, Form1.FinestraGrafico.PictureGrafico.Image)
     End Sub
 
     <Fact>

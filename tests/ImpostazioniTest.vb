@@ -59,7 +59,7 @@ Public Class ImpostazioniTest
         Assert.Equal(coloreX.ToArgb(), d.ColoreX.BackColor.ToArgb())
         Assert.Equal(-2, Form1.XlimMin)
         Premi(f.DisegnaGrafico)
-        Assert.Equal(Color.White.ToArgb(), Form1.flag.GetPixel(5, 5).ToArgb())
+        Assert.Equal(Color.White.ToArgb(), Form1.ImmagineGrafico.GetPixel(5, 5).ToArgb())
     End Sub
 
     <Fact>
@@ -104,7 +104,7 @@ Public Class ImpostazioniTest
             End Sub)
         Messaggi(Sub() f.ImpostaGrafico.PerformClick())
         Try
-            Assert.Equal(sfondo.ToArgb(), Form1.flag.GetPixel(5, 5).ToArgb())
+            Assert.Equal(sfondo.ToArgb(), Form1.ImmagineGrafico.GetPixel(5, 5).ToArgb())
             Assert.True(PixelIn(Color.Green, 0, Form1.altezza \ 10, Form1.larghezza, 1) > 100)
             Assert.True(PixelIn(Color.Blue, 0, Form1.Yassi, Form1.larghezza, 1) > Form1.larghezza \ 2)
             Assert.True(PixelIn(Color.Red, Form1.Xassi, 0, 1, Form1.altezza) > Form1.altezza \ 2)

@@ -183,10 +183,10 @@ Module Programma
     End Function
 
     ''' <summary>
-    ''' Quanti pixel di flag hanno il colore dato.
+    ''' Quanti pixel di ImmagineGrafico hanno il colore dato.
     ''' </summary>
     Function Pixel(ByVal colore As Color) As Integer
-        Return PixelIn(colore, 0, 0, Form1.flag.Width, Form1.flag.Height)
+        Return PixelIn(colore, 0, 0, Form1.ImmagineGrafico.Width, Form1.ImmagineGrafico.Height)
     End Function
 
     ''' <summary>
@@ -198,7 +198,7 @@ Module Programma
 End Module
 
 ''' <summary>
-''' Coordinate del grafico in pixel di flag, come le calcola Form1.
+''' Coordinate del grafico in pixel di ImmagineGrafico, come le calcola Form1.
 ''' </summary>
 Module Grafico
     Function Px(ByVal x As Double) As Integer
@@ -210,13 +210,13 @@ Module Grafico
     End Function
 
     ''' <summary>
-    ''' Quanti pixel del rettangolo di flag (in pixel) soddisfano il criterio.
+    ''' Quanti pixel del rettangolo di ImmagineGrafico (in pixel) soddisfano il criterio.
     ''' </summary>
     Function Conta(ByVal criterio As Func(Of Color, Boolean), ByVal x0 As Integer, ByVal y0 As Integer, ByVal larghezza As Integer, ByVal altezza As Integer) As Integer
         Dim n As Integer
-        For x = Math.Max(0, x0) To Math.Min(Form1.flag.Width - 1, x0 + larghezza - 1)
-            For y = Math.Max(0, y0) To Math.Min(Form1.flag.Height - 1, y0 + altezza - 1)
-                If criterio(Form1.flag.GetPixel(x, y)) Then n += 1
+        For x = Math.Max(0, x0) To Math.Min(Form1.ImmagineGrafico.Width - 1, x0 + larghezza - 1)
+            For y = Math.Max(0, y0) To Math.Min(Form1.ImmagineGrafico.Height - 1, y0 + altezza - 1)
+                If criterio(Form1.ImmagineGrafico.GetPixel(x, y)) Then n += 1
             Next
         Next
         Return n
@@ -227,7 +227,7 @@ Module Grafico
     End Function
 
     ''' <summary>
-    ''' Quanti pixel non bianchi (scritte, segni) ci sono nel rettangolo di flag.
+    ''' Quanti pixel non bianchi (scritte, segni) ci sono nel rettangolo di ImmagineGrafico.
     ''' </summary>
     Function Scritti(ByVal x0 As Integer, ByVal y0 As Integer, ByVal larghezza As Integer, ByVal altezza As Integer) As Integer
         Return Conta(Function(c) c.ToArgb() <> Color.White.ToArgb(), x0, y0, larghezza, altezza)

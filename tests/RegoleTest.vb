@@ -103,7 +103,7 @@ Public Class RegoleTest
     Sub DisegnaGraficiStudioDisegnaFunzioneEAssiInFlag()
         Principale()
         Form1.DisegnaGraficiStudio("x^2-1", 200, 300, 2, -2, 2, -2)
-        Dim immagine = Form1.flag
+        Dim immagine = Form1.ImmagineGrafico
         Assert.Equal(New Size(300, 200), immagine.Size)
         Assert.Equal(Color.White.ToArgb(), immagine.GetPixel(5, 5).ToArgb())
         Dim asse = Form1.FinestraDatiGrafico.ColoreY.BackColor.ToArgb()
@@ -115,6 +115,6 @@ Public Class RegoleTest
         Assert.True(rosso(75, 100))
         Assert.False(rosso(150, 60))
         Form1.DisegnaGraficiStudio("sqrt(x)", 200, 300, 2, -2, 2, -2)
-        Assert.Equal(0, Enumerable.Range(0, 145).Count(Function(x) Form1.flag.GetPixel(x, 0).ToArgb() = Color.Red.ToArgb()))
+        Assert.Equal(0, Enumerable.Range(0, 145).Count(Function(x) Form1.ImmagineGrafico.GetPixel(x, 0).ToArgb() = Color.Red.ToArgb()))
     End Sub
 End Class

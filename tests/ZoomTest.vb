@@ -69,10 +69,10 @@ Public Class ZoomTest
         Premi(f.CentraAssi)
         Limiti(-2, 2, -2, 2)
         Assert.Equal(4, CDbl(Form1.Funzioni(0)(0)), 3)
-        Dim prima = Form1.flag
+        Dim prima = Form1.ImmagineGrafico
         Premi(f.DisegnaGrafico)
-        Assert.NotSame(prima, Form1.flag)
-        Assert.Same(Form1.flag, Form1.FinestraGrafico.PictureGrafico.Image)
+        Assert.NotSame(prima, Form1.ImmagineGrafico)
+        Assert.Same(Form1.ImmagineGrafico, Form1.FinestraGrafico.PictureGrafico.Image)
         Assert.True(Passa(Form1.FunctionColor(0), 1, 1))
     End Sub
 
