@@ -163,14 +163,14 @@ Module Module1
     ''' an even one.
     ''' </summary>
     Public Function ValutaNumeriRazionali(ByVal num As String, ByRef n As Decimal, ByRef d As Decimal) As String
-        Dim indice1, indice2 As Boolean
+        Dim decimaleNum, decimaleDen As Boolean
         Dim temporaneo, separatore As String
         Dim temporaneo2, temporaneo3, Resto1 As Decimal
         Dim indice As Integer
         Dim stringhe As String
 
-        indice1 = False
-        indice2 = False
+        decimaleNum = False
+        decimaleDen = False
         stringhe = ""
         temporaneo = ""
         separatore = ""
@@ -189,15 +189,15 @@ Module Module1
                         Else
                             temporaneo = temporaneo & carattere
                         End If
-                    ' Both separators become "," before the Decimal conversions below. indice1 and
-                    ' indice2 record a decimal in the numerator and in the denominator.
+                    ' Both separators become "," before the Decimal conversions below. decimaleNum and
+                    ' decimaleDen record a decimal in the numerator and in the denominator.
                     Case "."c, ","c
                         If separatore = "" Then
                             stringhe = stringhe & ","
-                            indice1 = True
+                            decimaleNum = True
                         Else
                             temporaneo = temporaneo & ","
-                            indice2 = True
+                            decimaleDen = True
                         End If
                     Case "/"c
                         separatore = carattere
@@ -214,9 +214,9 @@ Module Module1
                 End Select
                 indice = indice + 1
             Loop Until indice > num.Length
-            If (Not indice1) And (Not indice2) Then
+            If (Not decimaleNum) And (Not decimaleDen) Then
             Else
-                If indice1 And indice2 Then
+                If decimaleNum And decimaleDen Then
                     ConvertiDaDecimale_aFrazione(stringhe, temporaneo2, temporaneo3)
                     stringhe = temporaneo2
                     Resto1 = temporaneo3
@@ -224,7 +224,7 @@ Module Module1
                     stringhe = CDec(stringhe) * temporaneo3
                     temporaneo = Resto1 * temporaneo2
                 Else
-                    If (Not indice1) Then
+                    If (Not decimaleNum) Then
                         ConvertiDaDecimale_aFrazione(temporaneo, temporaneo2, temporaneo3)
 
                         stringhe = CDec(stringhe) * temporaneo3 : temporaneo = temporaneo2
@@ -273,7 +273,7 @@ Module Module1
     ''' variable letter. A parenthesis counter must be back at 0 for "OK".
     ''' </summary>
     Public Function EspressioneOk(ByRef espressione As String, ByVal arg As String) As String
-        Dim indice2, indice3, indiceParentesi, carattere, coda, stringhe, condizione As String
+        Dim carVicino, carPrecedente, carLetto, carattere, coda, nome, testa As String
         Dim lunghezza, indice1, indice4, ctrParentesi, analisi As Integer
         Dim errore As String
 
@@ -296,10 +296,10 @@ Module Module1
                 Case ".", ","
                     ' A separator right after a non-digit is dropped, so "2+.5" becomes "2+5". A
                     ' separator at the very start is kept.
-                    indice2 = Right(Left(espressione, indice1 - 1), 1)
-                    If indice2 = "" Then
+                    carVicino = Right(Left(espressione, indice1 - 1), 1)
+                    If carVicino = "" Then
                     Else
-                        If Not ((Asc(indice2) > 47 And Asc(indice2) < 58)) Then
+                        If Not ((Asc(carVicino) > 47 And Asc(carVicino) < 58)) Then
                             espressione = Left(espressione, indice1 - 1) & Right(espressione, Len(espressione) - indice1)
                             lunghezza = Len(espressione)
                         End If
@@ -307,8 +307,8 @@ Module Module1
                 ' This tests the literal letter x, not arg.
                 Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
                     ' gestisce il passaggio 2(, 3X
-                    indice2 = Right(Left(espressione, indice1 + 1), 1)
-                    If indice2 = "(" Or indice2 = "x" Or indice2 = "X" Then
+                    carVicino = Right(Left(espressione, indice1 + 1), 1)
+                    If carVicino = "(" Or carVicino = "x" Or carVicino = "X" Then
                         espressione = Left(espressione, indice1) & "*" & Right(espressione, Len(espressione) - indice1)
                         indice1 = indice1 + 1
                         lunghezza = Len(espressione)
@@ -318,13 +318,13 @@ Module Module1
                 Case arg ' gestisce il passaggio 2x2x,2 sin(2)x sin(2)x(2)
                     ' Past the end this returns the last character again, so a variable at the end
                     ' sees itself as the next character and gets no "*".
-                    indice2 = Right(Left(espressione, indice1 + 1), 1)
-                    indice3 = Right(Left(espressione, indice1 - 1), 1)
+                    carVicino = Right(Left(espressione, indice1 + 1), 1)
+                    carPrecedente = Right(Left(espressione, indice1 - 1), 1)
                     ' A "*" goes in after the variable when a digit, a "(" or a function initial
                     ' (t, c, l, s or a, unless it is the variable itself) follows. This happens
                     ' only when an operator, a "(" or nothing comes before it. "x2" becomes "x*2"
                     ' and "xsin(1)" becomes "x*sin(1)".
-                    If ((StrComp(indice2, "t") = 0 And Not arg = "t") Or (StrComp(indice2, "c") = 0 And Not arg = "c") Or (StrComp(indice2, "l") = 0 And Not arg = "l") Or (StrComp(indice2, "s") = 0 And Not arg = "s") Or (StrComp(indice2, "a") = 0 And Not arg = "a") Or (indice2 = "(") Or (Asc(indice2) > 47 And Asc(indice2) < 58)) And (indice3 = "" Or indice3 = "+" Or indice3 = "-" Or indice3 = "*" Or indice3 = "/" Or indice3 = "(") Then
+                    If ((StrComp(carVicino, "t") = 0 And Not arg = "t") Or (StrComp(carVicino, "c") = 0 And Not arg = "c") Or (StrComp(carVicino, "l") = 0 And Not arg = "l") Or (StrComp(carVicino, "s") = 0 And Not arg = "s") Or (StrComp(carVicino, "a") = 0 And Not arg = "a") Or (carVicino = "(") Or (Asc(carVicino) > 47 And Asc(carVicino) < 58)) And (carPrecedente = "" Or carPrecedente = "+" Or carPrecedente = "-" Or carPrecedente = "*" Or carPrecedente = "/" Or carPrecedente = "(") Then
                         espressione = Left(espressione, indice1) & "*" & Right(espressione, Len(espressione) - indice1)
                         indice1 = indice1 + 1
                         lunghezza = Len(espressione)
@@ -333,8 +333,8 @@ Module Module1
                 ' steps over other function parentheses. An empty pair becomes a single 0, and the
                 ' step back makes that 0 the next character checked.
                 Case "(" 'gestisce il passaggio sin()=sin(0), sen()=sin(0)
-                    indice2 = Right(Left(espressione, indice1 + 1), 1)
-                    If indice2 = ")" Then
+                    carVicino = Right(Left(espressione, indice1 + 1), 1)
+                    If carVicino = ")" Then
                         espressione = Left(espressione, indice1 - 1) & "0" & Right(espressione, Len(espressione) - indice1 - 1)
                         lunghezza = Len(espressione)
                         indice1 = indice1 - 1
@@ -345,29 +345,29 @@ Module Module1
                 ' name.
                 Case ")"
                     ctrParentesi = ctrParentesi - 1 'gestisce il passaggio 3)3, a)(2-3), 3(2x4x2)3
-                    indice2 = Right(Left(espressione, indice1 + 1), 1)
+                    carVicino = Right(Left(espressione, indice1 + 1), 1)
                     ' A ")" followed by anything other than an operator or a parenthesis gets a
                     ' "*", so ")3" becomes ")*3". At the end the next character is the ")" itself,
                     ' so nothing is added.
-                    If Not (indice2 = "+" Or indice2 = "-" Or indice2 = "*" Or indice2 = "/" Or indice2 = "^" Or indice2 = ")" Or indice2 = "(") Then
+                    If Not (carVicino = "+" Or carVicino = "-" Or carVicino = "*" Or carVicino = "/" Or carVicino = "^" Or carVicino = ")" Or carVicino = "(") Then
                         espressione = Left(espressione, indice1) & "*" & Right(espressione, Len(espressione) - indice1)
                         lunghezza = Len(espressione)
                         indice1 = indice1 + 1
                     End If
                     ' ")(" becomes ")*(" without moving the index, so the "*" is the next
                     ' character visited.
-                    If indice2 = "(" Then
+                    If carVicino = "(" Then
                         espressione = Left(espressione, indice1) & "*" & Right(espressione, Len(espressione) - indice1)
                         lunghezza = Len(espressione)
                     End If
                 Case "*", "/", "+", "-", "^"
                     ' gestisce il passaggio 2x2*-3/2^-2-5
-                    indice2 = Right(Left(espressione, indice1 + 1), 1)
+                    carVicino = Right(Left(espressione, indice1 + 1), 1)
                     ' Any operator followed by *, /, + or - is rejected, including "*-" and "^-".
                     ' A trailing operator sees itself as the next character, so "2+" fails as
                     ' "++".
-                    If ((carattere = "*" Or carattere = "/" Or carattere = "+" Or carattere = "-" Or carattere = "^") And (indice2 = "/" Or indice2 = "*" Or indice2 = "+" Or indice2 = "-")) Then
-                        errore = "1: Espressione non valida (sequenza caratteri " & carattere & indice2 & " non ammessa)"
+                    If ((carattere = "*" Or carattere = "/" Or carattere = "+" Or carattere = "-" Or carattere = "^") And (carVicino = "/" Or carVicino = "*" Or carVicino = "+" Or carVicino = "-")) Then
+                        errore = "1: Espressione non valida (sequenza caratteri " & carattere & carVicino & " non ammessa)"
                         GoTo ExitF
                     End If
                     If ((carattere = "*" Or carattere = "/") And indice1 = 1) Then
@@ -376,29 +376,29 @@ Module Module1
                     End If
                     ' Only "^^" reaches this point as a doubled pair, and it collapses to a single
                     ' "^".
-                    If carattere = indice2 Then
+                    If carattere = carVicino Then
                         espressione = Left(espressione, indice1 - 1) & Right(espressione, Len(espressione) - indice1)
                         lunghezza = Len(espressione)
                         indice1 = indice1 - 1
                     End If
                 Case "e", "E"
-                    indice2 = Right(Left(espressione, indice1 + 1), 1) 'gestisce il passaggio exp(2^4/(2+4))^x
-                    indice3 = Right(Left(espressione, indice1 - 1), 1)
+                    carVicino = Right(Left(espressione, indice1 + 1), 1) 'gestisce il passaggio exp(2^4/(2+4))^x
+                    carPrecedente = Right(Left(espressione, indice1 - 1), 1)
                     ' Asc raises on an empty string, so an "e" at the start gets a space as its
                     ' predecessor.
-                    If indice3 = "" Then indice3 = " "
+                    If carPrecedente = "" Then carPrecedente = " "
                     ' For "e^" not after a digit or the variable, the "^" becomes "xp(" and
                     ' everything after it is wrapped, with the closing ")" at the very end.
                     ' "e^(4+2)" becomes "exp((4+2))". The index lands on the "p", so the new "("
                     ' is counted on the next pass and matched by the appended ")".
-                    If indice2 = "^" And Not (Asc(indice3) > 47 And Asc(indice3) < 58) And Not indice3 = arg Then
+                    If carVicino = "^" And Not (Asc(carPrecedente) > 47 And Asc(carPrecedente) < 58) And Not carPrecedente = arg Then
                         espressione = Left(espressione, indice1) & "xp(" & Right(espressione, Len(espressione) - indice1 - 1) & ")"
                         indice1 = indice1 + 2
                         lunghezza = Len(espressione)
                     Else
                         ' After a digit or the variable, "2e^3" becomes "2*exp(3)". Again the
                         ' index stops on the "p".
-                        If indice2 = "^" Then 'gestisce il passaggio ...e^(4+2)...=...
+                        If carVicino = "^" Then 'gestisce il passaggio ...e^(4+2)...=...
                             espressione = Left(espressione, indice1 - 1) & "*exp(" & Right(espressione, Len(espressione) - indice1 - 1) & ")"
                             indice1 = indice1 + 3
                             lunghezza = Len(espressione)
@@ -408,27 +408,27 @@ Module Module1
                             ' The name is read up to "(" or until the text runs out. Past the end
                             ' the last character repeats, so the bound on indice4 is what stops
                             ' the loop.
-                            stringhe = ""
+                            nome = ""
                             indice4 = 0
                             Do
                                 indice4 = indice4 + 1
-                                indiceParentesi = Right(Left(coda, indice4), 1)
-                                stringhe = stringhe & indiceParentesi
-                            Loop Until indiceParentesi = "(" Or indice4 = Len(espressione) + 1
+                                carLetto = Right(Left(coda, indice4), 1)
+                                nome = nome & carLetto
+                            Loop Until carLetto = "(" Or indice4 = Len(espressione) + 1
                             ' "2exp(1)" becomes "2*exp(1)". Both exp branches leave the index on
                             ' the "p", so the "(" is counted by the "(" case.
-                            If (stringhe = "exp(" Or stringhe = "EXP(") And (Asc(indice3) > 47 And Asc(indice3) < 58) Then
+                            If (nome = "exp(" Or nome = "EXP(") And (Asc(carPrecedente) > 47 And Asc(carPrecedente) < 58) Then
                                 espressione = Left(espressione, indice1 - 1) & "*" & Right(espressione, Len(espressione) - indice1 + 1)
                                 indice1 = indice1 + indice4 - 1
                                 lunghezza = Len(espressione)
                             Else
-                                If stringhe = "exp(" Or stringhe = "EXP(" Then
+                                If nome = "exp(" Or nome = "EXP(" Then
                                     indice1 = indice1 + indice4 - 2
                                 Else
                                     ' Any other "e" must be the exponent of a number. It needs a
                                     ' digit before it and a digit or sign after it, as in "2e5" or
                                     ' "2e-3".
-                                    If (Not (Asc(indice2) > 47 And Asc(indice2) < 58) And Not (indice2 = "+") And Not (indice2 = "-")) Or Not (Asc(indice3) > 47 And Asc(indice3) < 58) Then
+                                    If (Not (Asc(carVicino) > 47 And Asc(carVicino) < 58) And Not (carVicino = "+") And Not (carVicino = "-")) Or Not (Asc(carPrecedente) > 47 And Asc(carPrecedente) < 58) Then
                                         errore = "3: Espressione non valida"
                                         GoTo ExitF
                                     End If
@@ -440,15 +440,15 @@ Module Module1
                 ' that "(", so the "(" case never counts it again.
                 Case "a", "A", "c", "C", "d", "D", "l", "L", "m", "M", "p", "P", "r", "R", "s", "S", "t", "T"
                     coda = Right(espressione, Len(espressione) - indice1 + 1)
-                    stringhe = ""
-                    condizione = Left(espressione, indice1 - 1)
+                    nome = ""
+                    testa = Left(espressione, indice1 - 1)
                     indice4 = 0
                     Do
                         indice4 = indice4 + 1
-                        indiceParentesi = Right(Left(coda, indice4), 1)
-                        stringhe = stringhe & indiceParentesi
+                        carLetto = Right(Left(coda, indice4), 1)
+                        nome = nome & carLetto
 
-                    Loop Until indiceParentesi = "(" Or indice4 = Len(espressione) + 1
+                    Loop Until carLetto = "(" Or indice4 = Len(espressione) + 1
 
                     ctrParentesi = ctrParentesi + 1
                     indice1 = indice1 + indice4 - 1
@@ -456,15 +456,15 @@ Module Module1
 
                     ' These labels match regardless of case. A name outside the list is rejected,
                     ' including any name starting with d, m, p or r.
-                    Select Case stringhe
+                    Select Case nome
                         Case "Sinc(", "sinc(", "asin(", "Asin(", "Acos(", "acos(", "Atan(", "atan(", "sin(", "Sen(", "cos(", "Cos(", "tan(", "Tan(", "Ln(", "Log(", "ln(", "log(", "sinh(", "cosh(", "tanh(", "Sinh(", "Cosh(", "Tanh(", "abs(", "Abs(", "sqrt(", "Sqrt(", "cotan(", "cotg("
                             Try
                                 ' A name right after a digit gets a "*", so "2sin(x)" becomes
-                                ' "2*sin(x)". At the start condizione is empty and Asc raises; the
+                                ' "2*sin(x)". At the start testa is empty and Asc raises; the
                                 ' Catch then leaves the text unchanged.
-                                indiceParentesi = Right(condizione, 1)
-                                If (Asc(indiceParentesi) > 47 And Asc(indiceParentesi) < 58) And Not Right(condizione, 1) = "*" And Not Right(condizione, 1) = "/" And Not Right(condizione, 1) = "+" And Not Right(condizione, 1) = "-" And Not Right(condizione, 1) = "^" Then
-                                    espressione = condizione & "*" & coda
+                                carLetto = Right(testa, 1)
+                                If (Asc(carLetto) > 47 And Asc(carLetto) < 58) And Not Right(testa, 1) = "*" And Not Right(testa, 1) = "/" And Not Right(testa, 1) = "+" And Not Right(testa, 1) = "-" And Not Right(testa, 1) = "^" Then
+                                    espressione = testa & "*" & coda
                                     lunghezza = Len(espressione)
                                     indice1 = indice1 + 1
                                 End If
