@@ -12,9 +12,9 @@ Public Class Dati_grafico
     ''' error is returned.
     ''' </summary>
     Private Function VerificaIns(ByRef espressione As String) As String
-        Dim parola As String, car As String, sgn As Integer
+        Dim parola As String, indice As Integer
         Dim car1 As String, car2 As String, NumChar As Integer, caratter As String
-        Dim Nome As String = ""
+        Dim car As String = ""
         ' Outer spaces go first, so a "*" or "/" right after them still counts as the first
         ' character.
         espressione = Trim(espressione)
@@ -23,73 +23,73 @@ Public Class Dati_grafico
 
         LenExp = Len(espressione)
         Do
-            sgn = sgn + 1
-            Nome = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn), 1) ' si copia carattere per carattere verificando se è un tasto o TASTOLE
-            Select Case Nome
-                ' The space is cut out and sgn steps back so the scan resumes before the shifted
+            indice = indice + 1
+            car = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, indice), 1) ' si copia carattere per carattere verificando se è un tasto o TASTOLE
+            Select Case car
+                ' The space is cut out and indice steps back so the scan resumes before the shifted
                 ' text.
                 Case " "     'toglie gli spazi se ci sono
-                    espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn) ' toglie gli spazi vuoti
-                    sgn = sgn - 2
-                ' A separator with a non-digit before it is removed and sgn steps back, so the
+                    espressione = Microsoft.VisualBasic.Left(espressione, indice - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice) ' toglie gli spazi vuoti
+                    indice = indice - 2
+                ' A separator with a non-digit before it is removed and indice steps back, so the
                 ' character after it is read next; a "." that stays is stored as ",".
                 Case ".", ","
                     'visualizzazione del punto decimale nel testo
-                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn - 1), 1)
+                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, indice - 1), 1)
                     If car1 <> "" Then
                         If Not (Asc(car1) > 47 And Asc(car1) < 58) Then
-                            espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn)
+                            espressione = Microsoft.VisualBasic.Left(espressione, indice - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice)
                             LenExp = Len(espressione)
-                            sgn = sgn - 1
+                            indice = indice - 1
                         End If
                     End If
-                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn), 1) = "." Then
-                        espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & "," & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn)
+                    If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, indice), 1) = "." Then
+                        espressione = Microsoft.VisualBasic.Left(espressione, indice - 1) & "," & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice)
                     End If
                 Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"        'visualizzazione numeri
-                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn + 1), 1)
+                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, indice + 1), 1)
                     ' A digit directly before "(" or x is an implied product: "2x" becomes "2*x";
-                    ' sgn skips the inserted "*".
+                    ' indice skips the inserted "*".
                     If car1 = "(" Or car1 = "x" Or car1 = "X" Then
-                        espressione = Microsoft.VisualBasic.Left(espressione, sgn) & "*" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn)
-                        sgn = sgn + 1
+                        espressione = Microsoft.VisualBasic.Left(espressione, indice) & "*" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice)
+                        indice = indice + 1
                         LenExp = Len(espressione)
                     End If
                 Case "*", "/", "+", "-", "^"
-                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn + 1), 1)
+                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, indice + 1), 1)
                     ' This runs before the duplicate check below, so "++" is an error rather than
                     ' being collapsed.
-                    If (Nome = "*" Or Nome = "/" Or Nome = "+" Or Nome = "-") And (car1 = "/" Or car1 = "*" Or car1 = "+" Or car1 = "-") Then
-                        VerificaIns = "Espressione non valida (sequenza caratteri " & Nome & car1 & " non ammessa)"
+                    If (car = "*" Or car = "/" Or car = "+" Or car = "-") And (car1 = "/" Or car1 = "*" Or car1 = "+" Or car1 = "-") Then
+                        VerificaIns = "Espressione non valida (sequenza caratteri " & car & car1 & " non ammessa)"
                         Exit Function
-                    ElseIf (Nome = "*" Or Nome = "/") And (sgn = 1) Then
-                        VerificaIns = "L'Espressione non può iniziare con  " & Nome
+                    ElseIf (car = "*" Or car = "/") And (indice = 1) Then
+                        VerificaIns = "L'Espressione non può iniziare con  " & car
                         Exit Function
-                    ElseIf Nome = car1 Then
-                        espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn)
+                    ElseIf car = car1 Then
+                        espressione = Microsoft.VisualBasic.Left(espressione, indice - 1) & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice)
                         LenExp = Len(espressione)
-                        sgn = sgn - 1
+                        indice = indice - 1
                     End If
                 Case "e", "E"
-                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn + 1), 1)
-                    car2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, sgn - 1), 1)
+                    car1 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, indice + 1), 1)
+                    car2 = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(espressione, indice - 1), 1)
                     ' At the start there is no previous character; a space gives Asc something to
                     ' read and counts as a non-digit.
                     If car2 = "" Then
                         car2 = " "
                     End If
                     ' With no digit before it, "e^2" becomes "exp(2)": everything after the "^" is
-                    ' wrapped in brackets and sgn moves onto the inserted "p".
+                    ' wrapped in brackets and indice moves onto the inserted "p".
                     If car1 = "^" And Not (Asc(car2) > 47 And Asc(car2) < 58) Then
-                        espressione = Microsoft.VisualBasic.Left(espressione, sgn) & "xp" & "(" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn - 1) & ")"
-                        sgn = sgn + 2
+                        espressione = Microsoft.VisualBasic.Left(espressione, indice) & "xp" & "(" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice - 1) & ")"
+                        indice = indice + 2
                         LenExp = Len(espressione)
                     ElseIf car1 = "^" Then
-                        espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & "*" & "exp" & "(" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn - 1) & ")"
-                        sgn = sgn + 3
+                        espressione = Microsoft.VisualBasic.Left(espressione, indice - 1) & "*" & "exp" & "(" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice - 1) & ")"
+                        indice = indice + 3
                         LenExp = Len(espressione)
                     Else
-                        parola = Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn + 1)
+                        parola = Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice + 1)
                         ParoleExp = ""
                         NumChar = 0
                         Do
@@ -98,11 +98,11 @@ Public Class Dati_grafico
                             ParoleExp = ParoleExp & caratter
                         Loop Until caratter = "(" Or NumChar = Len(espressione) + 1
                         If (ParoleExp = "exp(" Or ParoleExp = "EXP(") And (Asc(car2) > 47 And Asc(car2) < 58) Then
-                            espressione = Microsoft.VisualBasic.Left(espressione, sgn - 1) & "*" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - sgn + 1)
-                            sgn = sgn + NumChar - 1
+                            espressione = Microsoft.VisualBasic.Left(espressione, indice - 1) & "*" & Microsoft.VisualBasic.Right(espressione, Len(espressione) - indice + 1)
+                            indice = indice + NumChar - 1
                             LenExp = Len(espressione)
                         ElseIf ParoleExp = "exp(" Or ParoleExp = "EXP(" Then
-                            sgn = sgn + NumChar - 2
+                            indice = indice + NumChar - 2
                         ElseIf Not (Asc(car1) > 47 And Asc(car1) < 58) And car1 <> "+" And car1 <> "-" Then
                             VerificaIns = "Espressione non valida"
                             Exit Function
@@ -116,9 +116,9 @@ Public Class Dati_grafico
                     VerificaIns = "Espressione non valida"
                     Exit Function
             End Select
-        Loop Until sgn = LenExp Or LenExp = 0
+        Loop Until indice = LenExp Or LenExp = 0
         VerificaIns = "OK"
-        If Nome = "" Then VerificaIns = "Nessun carattere inserito"
+        If car = "" Then VerificaIns = "Nessun carattere inserito"
     End Function
 
     Private Sub Accetta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accetta.Click
