@@ -4,7 +4,6 @@ Public Class Form1
     Public Shared ZoomXY(1) As Short, ZoomX1Y1(1) As Short
     Public Shared ZoomRect As New Rectangle
     Public Shared RectPen As New Pen(Color.DeepSkyBlue)
-    Dim Panel1_MouseDownBool As Boolean
     Public Shared ZoomRequest As Boolean                 'vale true se è richiesto lo zoom
     Public Shared ZoomWindowID As String                 'vale "Imposta" se lo zoom è richiesto dal FormImpostaGrafico
     Public Shared Espressioni() As String                'array contenente le espressioni delle funzioni da disegnare
@@ -42,7 +41,6 @@ Public Class Form1
     Public Shared Xassi As Integer                       'Contiene la coordinata x sullo schermo in cui verrà disegnato l'asse y
     Public Shared Yassi As Integer                       'Contiene la coordinata y sullo schermo in cui verrà disegnato l'asse x
     Public Shared SfondoGrafico As Image
-    Dim NewMDIChild As New FormStudio
 
     Public Shared ModBool As Boolean = False             'Variabile per la modifica delle funzione
     Public Shared FinestraGrafico As New FormStudio       'Finestra che conterrà il grafico
@@ -58,7 +56,6 @@ Public Class Form1
     End Sub
 
     Private Sub Aggiorna()
-        Dim nuovagrandezza As New Pen(Color.Black)
         If ZoomRequest = True Then
 
             'Punti del box di zoom parametrizzato
@@ -98,7 +95,7 @@ Public Class Form1
             End Try
             'ridisegna il grafico con zoom
             RicalcolaGrafico(Espressioni)
-            formGraphics = Graphics.FromImage(CType(ImmagineGrafico, Bitmap))
+            formGraphics = Graphics.FromImage(ImmagineGrafico)
             FinestraGrafico.PictureGrafico.Refresh()
             If FunzioniInserite.Items.Count > 0 Then
                 DisegnaGrafici()
@@ -117,7 +114,6 @@ Public Class Form1
     End Sub
 
     Private Sub DisegnaDerivata_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisegnaDerivata.Click
-        Dim cancella As New Pen(Color.Black)
         If ImmagineGrafico Is Nothing Then
             MsgBox("Nessuna funzione disegnata")
         Else
@@ -127,7 +123,6 @@ Public Class Form1
             CalcolaDerivate()
             DisegnaDerivate(formGraphics)
             FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
-            cancella.Dispose()
             DerivataCalcolata = False
         End If
     End Sub
@@ -449,7 +444,6 @@ Public Class Form1
     End Sub
 
     Public Shared Sub DisegnaGraficiParam(ByVal sx As String, ByVal sy As String, ByVal tmin As Double, ByVal tmax As Double)
-        Dim i As Short
         Dim metodoPen As New Pen(Color.Red)
         'ricordare la seguente riga, perchè serve a cancellare il rettangolino in memoria
         Xassi = larghezza * XlimMin / (XlimMin - XlimMax)                'Punto di intersezione dell'asse y con l'asse x
@@ -502,7 +496,6 @@ Public Class Form1
             End If
             t = t + Xrisol
         Loop While Not (t > tmax)       'continua il ciclo se non ho raggiunto la fine del grafico
-        i = 0
         FinestraGrafico.PictureGrafico.Image = ImmagineGrafico
         metodoPen.Dispose()
     End Sub
@@ -756,7 +749,6 @@ Public Class Form1
         FinestraGrafico.Show()
         larghezza = FinestraGrafico.PictureGrafico.Width                    'Memorizza la larghezza di PictureBox 
         altezza = FinestraGrafico.PictureGrafico.Height
-        Dim emptyImage As New Bitmap(larghezza, altezza)
 
         'RisoluzioneX=(limite massimo - limite minimo)/ larghezza dell'area di disegno(in pixel)
         FinestraDatiGrafico.RisoluzioneX.Text = (FinestraDatiGrafico.Xmax.Text - FinestraDatiGrafico.Xmin.Text) / larghezza
@@ -772,9 +764,7 @@ Public Class Form1
         tmin = -3.2
         tmax = 3.2
         VaiAFunzioni.Enabled = False
-        Dim dirPath As String = System.IO.Directory.GetCurrentDirectory
         SfondoGrafico = Image.FromFile("Sfondo grafico.jpg")
-        emptyImage = SfondoGrafico
 
         FinestraGrafico.PictureGrafico.Image = SfondoGrafico
 
@@ -1271,7 +1261,6 @@ fineSalva:
         Dim colore As Color
         Dim i As Short
         Dim GraphColor As KnownColor = KnownColor.Red
-        Dim Form2 As New FormInserisci(NumeroFunzione)
         XlimMin = FinestraDatiGrafico.Xmin.Text
         XlimMax = FinestraDatiGrafico.Xmax.Text
         Xrisol = CDbl(FinestraDatiGrafico.RisoluzioneX.Text)

@@ -46,17 +46,17 @@ Public Class FormStudio
             Form1.MouseMosso = True
             Form1.RectPen.DashStyle = Drawing2D.DashStyle.DashDot
             Form1.RectPen.Color = Color.White
-            Form1.ZoomRect.Height = CInt(Math.Abs((Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))))
-            Form1.ZoomRect.Width = CInt(Math.Abs((Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))))
-            Form1.ZoomRect.X = CInt(Math.Min(Form1.ZoomXY(0), Form1.ZoomX1Y1(0)))
-            Form1.ZoomRect.Y = CInt(Math.Min(Form1.ZoomXY(1), Form1.ZoomX1Y1(1)))
+            Form1.ZoomRect.Height = Math.Abs(Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))
+            Form1.ZoomRect.Width = Math.Abs(Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))
+            Form1.ZoomRect.X = Math.Min(Form1.ZoomXY(0), Form1.ZoomX1Y1(0))
+            Form1.ZoomRect.Y = Math.Min(Form1.ZoomXY(1), Form1.ZoomX1Y1(1))
             ZoomWindow.DrawRectangle(Form1.RectPen, Form1.ZoomRect)
             Form1.ZoomX1Y1(0) = CShort(e.X)
             Form1.ZoomX1Y1(1) = CShort(e.Y)
-            Form1.ZoomRect.Height = CInt(Math.Abs((Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))))
-            Form1.ZoomRect.Width = CInt(Math.Abs((Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))))
-            Form1.ZoomRect.X = CInt(Math.Min(Form1.ZoomXY(0), Form1.ZoomX1Y1(0)))
-            Form1.ZoomRect.Y = CInt(Math.Min(Form1.ZoomXY(1), Form1.ZoomX1Y1(1)))
+            Form1.ZoomRect.Height = Math.Abs(Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))
+            Form1.ZoomRect.Width = Math.Abs(Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))
+            Form1.ZoomRect.X = Math.Min(Form1.ZoomXY(0), Form1.ZoomX1Y1(0))
+            Form1.ZoomRect.Y = Math.Min(Form1.ZoomXY(1), Form1.ZoomX1Y1(1))
             Form1.RectPen.Color = Color.Black
             ' The refresh wipes everything drawn through CreateGraphics, so the black rectangle
             ' has to be drawn after it, not before.
@@ -88,10 +88,10 @@ Public Class FormStudio
 
             Form1.RectPen.DashStyle = Drawing2D.DashStyle.Solid
             Form1.RectPen.Color = Color.White
-            Form1.ZoomRect.Height = CInt(Math.Abs((Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))))
-            Form1.ZoomRect.Width = CInt(Math.Abs((Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))))
-            Form1.ZoomRect.X = CInt(Form1.ZoomXY(0))
-            Form1.ZoomRect.Y = CInt(Form1.ZoomXY(1))
+            Form1.ZoomRect.Height = Math.Abs(Form1.ZoomXY(1) - Form1.ZoomX1Y1(1))
+            Form1.ZoomRect.Width = Math.Abs(Form1.ZoomXY(0) - Form1.ZoomX1Y1(0))
+            Form1.ZoomRect.X = Form1.ZoomXY(0)
+            Form1.ZoomRect.Y = Form1.ZoomXY(1)
             Form1.ZoomX1Y1(0) = CShort(e.X)
             Form1.ZoomX1Y1(1) = CShort(e.Y)
 
@@ -195,7 +195,7 @@ Public Class FormStudio
             Else
                 ' Only explicit functions keep per-pixel ordinates that can be slid; parametric
                 ' curves are redrawn in full.
-                RicalcolaGraficoPerScroll(val, CDbl(Form1.XlimMin), Form1.XlimMax, Form1.Espressioni, Form1.Funzioni)
+                RicalcolaGraficoPerScroll(val, Form1.XlimMin, Form1.XlimMax, Form1.Espressioni, Form1.Funzioni)
                 Form1.DisegnaGrafici()
             End If
         Else

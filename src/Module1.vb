@@ -274,7 +274,7 @@ Module Module1
     ''' </summary>
     Public Function EspressioneOk(ByRef espressione As String, ByVal arg As String) As String
         Dim carVicino, carPrecedente, carLetto, carattere, coda, nome, testa As String
-        Dim lunghezza, indice1, indice4, ctrParentesi, analisi As Integer
+        Dim lunghezza, indice1, indice4, ctrParentesi As Integer
         Dim errore As String
 
         carattere = ""
@@ -480,8 +480,7 @@ Module Module1
                     GoTo ExitF
             End Select
         Loop Until indice1 = lunghezza Or lunghezza = 0
-        analisi = ctrParentesi
-        If analisi = 0 Then
+        If ctrParentesi = 0 Then
             errore = "OK"
         Else
             errore = "6: Ricontrollare le parentesi"
@@ -748,8 +747,8 @@ ExitF:
                             ' parked in sumParz.
                             If (stringheA = "NoRaz") Then ' L'ESPONENTE è un numero reale o complesso. L'ELEVAMENTO A POTENZA VA FATTO SOLO SE IL RISULTATO DELLA FUNZIONE PRECEDENTE è UN NUMERO REALE.....
                                 If Not Double.IsNaN(ordinateA) Then 'VERIFICA SE L'ESPONENTE è UN NUMERO REALE
-                                    If Not segnoPrec = "-" Then ordinate = ordinate ^ (CType(ordinateA, Double))
-                                    If segnoPrec = "-" Then ordinate = -(ordinate ^ (CType(ordinateA, Double)))
+                                    If Not segnoPrec = "-" Then ordinate = ordinate ^ ordinateA
+                                    If segnoPrec = "-" Then ordinate = -(ordinate ^ ordinateA)
                                     If Not sumParz = 0 Then
                                         If segnoPrec = "*" Then
                                             ordinate = sumParz * ordinate
@@ -772,8 +771,8 @@ ExitF:
                                 ' more is raised. Otherwise the result is NaN
                                 ' and the scan stops.
                                 If Not Double.IsNaN(ordinateA) And ordinate >= 0 Then
-                                    If Not segnoPrec = "-" Then ordinate = ordinate ^ (CType(ordinateA, Double))
-                                    If segnoPrec = "-" Then ordinate = -(ordinate ^ (CType(ordinateA, Double)))
+                                    If Not segnoPrec = "-" Then ordinate = ordinate ^ ordinateA
+                                    If segnoPrec = "-" Then ordinate = -(ordinate ^ ordinateA)
                                     If Not sumParz = 0 Then
                                         If segnoPrec = "*" Then
                                             ordinate = sumParz * ordinate
@@ -796,16 +795,16 @@ ExitF:
                             ' n is odd. (-8)^(1/3) gives -2 and (-8)^(2/3) gives 4.
                             If ordinate > 0 Then
                                 If Not segnoPrec = "-" Then
-                                    ordinate = ordinate ^ (CType(ordinateA, Double))
+                                    ordinate = ordinate ^ ordinateA
                                 Else
-                                    ordinate = -(ordinate ^ (CType(ordinateA, Double)))
+                                    ordinate = -(ordinate ^ ordinateA)
                                 End If
                             Else
                                 ordinate = -ordinate
                                 If Not segnoPrec = "-" And Not CType(Convert.ToInt64(n / 2), Decimal) = n / 2 Then
-                                    ordinate = -(ordinate ^ (CType(ordinateA, Double)))
+                                    ordinate = -(ordinate ^ ordinateA)
                                 Else
-                                    ordinate = (ordinate) ^ (CType(ordinateA, Double))
+                                    ordinate = (ordinate) ^ ordinateA
                                 End If
                             End If
                             If Not sumParz = 0 Then
@@ -1004,7 +1003,7 @@ ExitF:
                         stringheA = Right(str, Len(str) - indice1)
                         ordinate_ = ValutaFunzione(parola, CalcolaOrdinata(stringheA, ascissa, indice))
                         If Not Double.IsNaN(ordinate_) Then
-                            prodTemp = CType(ordinate_, Double)
+                            prodTemp = ordinate_
                         Else
                             errore = ordinate_
                             indice1 = Len(str) + 1
