@@ -281,7 +281,7 @@ Public Class Form1
         Dim util, util1, cont1, cont2 As Long
         Dim metodoPen As New Pen(Color.Red)
         Dim carattere As New Font("Arial", 7)
-        Dim scriviFont As New SolidBrush(Color.Black)
+        Dim pennello As New SolidBrush(Color.Black)
         Dim Primablocco As Bitmap
         Dim StepSfondo As Short
         Primablocco = New Bitmap(l, a)                                      'Bitmap di max l*a
@@ -306,25 +306,25 @@ Public Class Form1
         StepSfondo = ymax * 5 / (ymax - ymin)            'stabilisce il limite x all'intero più vicino
 
         For i = 0 To 5
-            formGraphics.DrawString(Format(xmin + i * (xmax - xmin) / 5, risoluzione(Xrisol)), FinestraDatiGrafico.EtichetteFont.Font, scriviFont, CSng((i * l / 5) - 2), CSng(YassiStud + 4))
-            formGraphics.DrawString("|", carattere, scriviFont, CSng((i * l / 5) - 3), CSng(YassiStud - 5))
+            formGraphics.DrawString(Format(xmin + i * (xmax - xmin) / 5, risoluzione(Xrisol)), FinestraDatiGrafico.EtichetteFont.Font, pennello, CSng((i * l / 5) - 2), CSng(YassiStud + 4))
+            formGraphics.DrawString("|", carattere, pennello, CSng((i * l / 5) - 3), CSng(YassiStud - 5))
             If GrigliaOn Then
                 For cont = 1 To 5
-                    formGraphics.DrawString(Chr(149), carattere, scriviFont, CSng((i * l / 5) - 4), CSng((cont * (a) / 5) - 7)) '149 è il codice Ascii del carattere "•"
+                    formGraphics.DrawString(Chr(149), carattere, pennello, CSng((i * l / 5) - 4), CSng((cont * (a) / 5) - 7)) '149 è il codice Ascii del carattere "•"
                 Next
             Else
-                scriviFont.Color = FinestraDatiGrafico.ColoreSfondoGrafico.BackColor
+                pennello.Color = FinestraDatiGrafico.ColoreSfondoGrafico.BackColor
                 For cont = 1 To 5
-                    formGraphics.DrawString(Chr(149), carattere, scriviFont, CSng((i * l / 5) - 4), CSng((cont * (a) / 5) - 7)) '149 è il codice Ascii del carattere "•"
+                    formGraphics.DrawString(Chr(149), carattere, pennello, CSng((i * l / 5) - 4), CSng((cont * (a) / 5) - 7)) '149 è il codice Ascii del carattere "•"
                 Next
-                scriviFont.Color = FinestraDatiGrafico.ColoreX.BackColor
+                pennello.Color = FinestraDatiGrafico.ColoreX.BackColor
             End If
         Next
 
         For i = 0 To 5
             If i <> StepSfondo Then
-                formGraphics.DrawString(Format(ymax - i * (ymax - ymin) / 5, risoluzione(Yrisol)), FinestraDatiGrafico.EtichetteFont.Font, scriviFont, CSng(XassiStud + 2), CSng((i * a / 5) - 7))
-                formGraphics.DrawString("--", carattere, scriviFont, CSng(XassiStud - 4), CSng((i * a / 5) - 7))
+                formGraphics.DrawString(Format(ymax - i * (ymax - ymin) / 5, risoluzione(Yrisol)), FinestraDatiGrafico.EtichetteFont.Font, pennello, CSng(XassiStud + 2), CSng((i * a / 5) - 7))
+                formGraphics.DrawString("--", carattere, pennello, CSng(XassiStud - 4), CSng((i * a / 5) - 7))
             End If
         Next
 
@@ -502,7 +502,7 @@ Public Class Form1
 
     Public Shared Sub DisegnaAssi(ByVal X As Integer, ByVal Y As Integer)
         Dim carattere As New Font("Arial", 7) 'indica il carattere della scritta
-        Dim scriviFont As New SolidBrush(Color.Black)
+        Dim pennello As New SolidBrush(Color.Black)
         Dim disCoordAssi As New Pen(Color.Red)
         Dim i, cont As Short
         Dim IntervalliX As Short = CInt(FinestraDatiGrafico.IntervalliX.Text)
@@ -511,33 +511,33 @@ Public Class Form1
         StepSfondo = YlimMax * IntervalliY / (YlimMax - YlimMin)            'stabilisce il limite x all'intero più vicino
 
         For i = 0 To IntervalliX
-            scriviFont.Color = FinestraDatiGrafico.ColoreX.BackColor
-            formGraphics.DrawString(Format(XlimMin + i * (XlimMax - XlimMin) / IntervalliX, risoluzione(Xrisol)), FinestraDatiGrafico.EtichetteFont.Font, scriviFont, CSng(((i * larghezza) / IntervalliX) - 2), CSng(Y + 4))
-            formGraphics.DrawString("|", carattere, scriviFont, CSng(((i * larghezza) / IntervalliX) - 3), CSng(Y - 5))
+            pennello.Color = FinestraDatiGrafico.ColoreX.BackColor
+            formGraphics.DrawString(Format(XlimMin + i * (XlimMax - XlimMin) / IntervalliX, risoluzione(Xrisol)), FinestraDatiGrafico.EtichetteFont.Font, pennello, CSng(((i * larghezza) / IntervalliX) - 2), CSng(Y + 4))
+            formGraphics.DrawString("|", carattere, pennello, CSng(((i * larghezza) / IntervalliX) - 3), CSng(Y - 5))
             If GrigliaOn Then
-                scriviFont.Color = FinestraDatiGrafico.GridColor.BackColor
-                disCoordAssi.Brush = scriviFont
+                pennello.Color = FinestraDatiGrafico.GridColor.BackColor
+                disCoordAssi.Brush = pennello
                 disCoordAssi.DashStyle = Drawing2D.DashStyle.Dash
                 For cont = 1 To IntervalliY
                     formGraphics.DrawLine(disCoordAssi, CSng(0), CSng((cont * (altezza) / IntervalliY)), CSng(larghezza), CSng(cont * (altezza) / IntervalliY))
                 Next
                 formGraphics.DrawLine(disCoordAssi, CSng(((i * larghezza) / IntervalliX)), CSng(0), CSng(((i * larghezza) / IntervalliX)), CSng(altezza))
             Else
-                scriviFont.Color = FinestraGrafico.PictureGrafico.BackColor
-                disCoordAssi.Brush = scriviFont
+                pennello.Color = FinestraGrafico.PictureGrafico.BackColor
+                disCoordAssi.Brush = pennello
                 For cont = 1 To IntervalliY
                     formGraphics.DrawLine(disCoordAssi, CSng(0), CSng((cont * (altezza) / IntervalliY)), CSng(larghezza), CSng(cont * (altezza) / IntervalliY))
                 Next
                 formGraphics.DrawLine(disCoordAssi, CSng(((i * larghezza) / IntervalliX)), CSng(0), CSng(((i * larghezza) / IntervalliX)), CSng(altezza))
-                scriviFont.Color = FinestraDatiGrafico.ColoreX.BackColor
-                disCoordAssi.Brush = scriviFont
+                pennello.Color = FinestraDatiGrafico.ColoreX.BackColor
+                disCoordAssi.Brush = pennello
             End If
         Next
         For i = 0 To IntervalliY
-            scriviFont.Color = FinestraDatiGrafico.ColoreY.BackColor
+            pennello.Color = FinestraDatiGrafico.ColoreY.BackColor
             If i <> StepSfondo Then
-                formGraphics.DrawString(Format(YlimMax - i * (YlimMax - YlimMin) / IntervalliY, risoluzione(Yrisol)), FinestraDatiGrafico.EtichetteFont.Font, scriviFont, CSng(X + 2), CSng(((i * (altezza) / IntervalliY) - 7)))
-                formGraphics.DrawString("--", carattere, scriviFont, CSng(X - 4), CSng(((i * (altezza) / IntervalliY) - 7)))
+                formGraphics.DrawString(Format(YlimMax - i * (YlimMax - YlimMin) / IntervalliY, risoluzione(Yrisol)), FinestraDatiGrafico.EtichetteFont.Font, pennello, CSng(X + 2), CSng(((i * (altezza) / IntervalliY) - 7)))
+                formGraphics.DrawString("--", carattere, pennello, CSng(X - 4), CSng(((i * (altezza) / IntervalliY) - 7)))
             End If
         Next
         disCoordAssi.Color = FinestraDatiGrafico.ColoreY.BackColor 'assegno al colore di disegno il colore scelto nelle impostazioni
@@ -546,7 +546,7 @@ Public Class Form1
         disCoordAssi.Color = FinestraDatiGrafico.ColoreX.BackColor
         formGraphics.DrawLine(disCoordAssi, 0, Y, larghezza, Y)
         carattere.Dispose()
-        scriviFont.Dispose()
+        pennello.Dispose()
         disCoordAssi.Dispose()
     End Sub
 
@@ -904,8 +904,8 @@ Public Class Form1
     Private Sub Massimi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Massimi.Click
         Dim contafunzioni, cont As Short
         Dim carattere As New Font("Times New Roman", 7)
-        Dim scriviFont As New SolidBrush(Color.Tomato)
-        Dim cancella As New Pen(Color.Red)
+        Dim pennello As New SolidBrush(Color.Tomato)
+        Dim contorno As New Pen(Color.Red)
         Dim dis1, dis2 As Long
 
         If NumeroFunzione > 0 Then
@@ -915,7 +915,7 @@ Public Class Form1
             formGraphics = Graphics.FromImage(ImmagineGrafico)
             CalcolaDerivate()
             For contafunzioni = 0 To NumeroFunzione - 1
-                scriviFont.Color = FunctionColor(contafunzioni)
+                pennello.Color = FunctionColor(contafunzioni)
                 If FunzioniInserite.GetItemChecked(contafunzioni) = True Then
                     If MaxMin(contafunzioni) Is Nothing Then
                         MsgBox("Non sono presenti Max o Min nell'intervallo specificato")
@@ -923,9 +923,9 @@ Public Class Form1
                         For cont = 0 To MaxMin(contafunzioni).Length - 1
                             dis1 = CInt(Xassi + ((MaxMin(contafunzioni)(cont)(0)) * larghezza / (XlimMax - XlimMin)))
                             dis2 = CInt(Yassi + ((MaxMin(contafunzioni)(cont)(1)) * (altezza) / (YlimMin - YlimMax)))
-                            formGraphics.DrawString("(" & Format(MaxMin(contafunzioni)(cont)(0), risoluzione(Xrisol)) & "  " & Format(MaxMin(contafunzioni)(cont)(1), risoluzione(Xrisol)) & ")", carattere, scriviFont, dis1, dis2)
-                            formGraphics.DrawEllipse(cancella, dis1 - 2, dis2 - 2, 4, 4)
-                            formGraphics.FillEllipse(scriviFont, dis1 - 2, dis2 - 2, 4, 4)
+                            formGraphics.DrawString("(" & Format(MaxMin(contafunzioni)(cont)(0), risoluzione(Xrisol)) & "  " & Format(MaxMin(contafunzioni)(cont)(1), risoluzione(Xrisol)) & ")", carattere, pennello, dis1, dis2)
+                            formGraphics.DrawEllipse(contorno, dis1 - 2, dis2 - 2, 4, 4)
+                            formGraphics.FillEllipse(pennello, dis1 - 2, dis2 - 2, 4, 4)
                         Next
                     End If
                 Else
@@ -938,7 +938,7 @@ Public Class Form1
     Private Sub Intersezioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Intersezioni.Click
         Dim contafunzioni, cont As Short
         Dim carattere As New Font("Arial", 7)
-        Dim scriviFont As New SolidBrush(Color.Green)
+        Dim pennello As New SolidBrush(Color.Green)
         Dim coordX As Integer
         Dim coordY As Integer
         Dim valore1 As Double
@@ -950,19 +950,19 @@ Public Class Form1
             RicalcolaGrafico(Espressioni)
             For contafunzioni = 0 To NumeroFunzione - 1
                 If FunzioniInserite.GetItemChecked(contafunzioni) = True Then
-                    scriviFont.Color = FunctionColor(contafunzioni)
+                    pennello.Color = FunctionColor(contafunzioni)
                     If IntersectAxis(contafunzioni) Is Nothing Then
                         MsgBox("Non sono presenti intersezioni nell'intervallo specificato")
                     Else
                         For cont = 0 To IntersectAxis(contafunzioni).Length - 1
                             coordX = Xassi + (IntersectAxis(contafunzioni)(cont) * larghezza / (XlimMax - XlimMin))
-                            formGraphics.DrawString("(" & Format(IntersectAxis(contafunzioni)(cont), risoluzione(Xrisol)) & ")", carattere, scriviFont, coordX, Yassi - 10)
+                            formGraphics.DrawString("(" & Format(IntersectAxis(contafunzioni)(cont), risoluzione(Xrisol)) & ")", carattere, pennello, coordX, Yassi - 10)
                         Next
                     End If
                     valore1 = CalcolaOrdinata(FunzioniInserite.Items(contafunzioni), 0, 1)  'intersezione con l'asse y
                     If Not Double.IsNaN(valore1) And Not Double.IsNegativeInfinity(valore1) And Not Double.IsPositiveInfinity(valore1) Then
                         coordY = Yassi - (valore1 * (altezza) / (YlimMax - YlimMin))
-                        formGraphics.DrawString("(" & Format(valore1, risoluzione(Yrisol)) & ")", carattere, scriviFont, Xassi - 35, coordY)
+                        formGraphics.DrawString("(" & Format(valore1, risoluzione(Yrisol)) & ")", carattere, pennello, Xassi - 35, coordY)
                     End If
                 End If
             Next
@@ -1031,7 +1031,7 @@ Public Class Form1
     End Sub
     Private Sub GraficoDaStampare_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles GraficoDaStampare.PrintPage
         Dim carattere As New Font("Times New Roman", 12)
-        Dim scriviFont As New SolidBrush(Color.Black)
+        Dim pennello As New SolidBrush(Color.Black)
         Dim cont As Short
         Dim valore1 As String
 
@@ -1045,7 +1045,7 @@ Public Class Form1
 
             valore1 = valore1 & " nell'intervallo (" & XlimMin & " , " & XlimMax & ")"
         End If
-        e.Graphics.DrawString(valore1, carattere, scriviFont, 150, 30)
+        e.Graphics.DrawString(valore1, carattere, pennello, 150, 30)
         e.Graphics.DrawImage(FinestraGrafico.PictureGrafico.Image, 0, 190)
     End Sub
     Private Sub AnteprimaStampa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnteprimaStampa.Click
